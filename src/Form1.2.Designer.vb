@@ -1,0 +1,65 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents Discovery As System.Windows.Forms.TabPage
+    Friend WithEvents Download As System.Windows.Forms.TabPage
+    Friend WithEvents TranslateBar As System.Windows.Forms.TabPage
+    Friend WithEvents Setup As System.Windows.Forms.TabPage
+    Friend WithEvents btDiscovery As System.Windows.Forms.Button
+    Friend WithEvents clientconnect As System.Windows.Forms.Button
+    Friend WithEvents btdisconnect As System.Windows.Forms.Button
+    Friend WithEvents ConnStatusTxtBox As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox40 As System.Windows.Forms.TextBox
+    Friend WithEvents open1 As System.Windows.Forms.Button
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents save1 As System.Windows.Forms.Button
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Clrall As System.Windows.Forms.Button
+    Friend WithEvents TextBox6 As System.Windows.Forms.TextBox
+    Friend WithEvents InstrBlueRange As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Serialnotxt As System.Windows.Forms.TextBox
+    Friend WithEvents Nametxt As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Logcounter As System.Windows.Forms.TextBox
+    Friend WithEvents getdata As System.Windows.Forms.Button
+    Friend WithEvents saveas As System.Windows.Forms.Button
+    Friend WithEvents counter As System.Windows.Forms.Button
+    Friend WithEvents clearinst As System.Windows.Forms.Button
+    Friend WithEvents MnuPSetup As System.Windows.Forms.Button
+    Friend WithEvents MnuPreview As System.Windows.Forms.Button
+    Friend WithEvents clrData As System.Windows.Forms.Button
+    Friend WithEvents MnuPrint As System.Windows.Forms.Button
+    Friend WithEvents Readscale As System.Windows.Forms.Button
+    Friend WithEvents ReadTCtype As System.Windows.Forms.Button
+    Friend WithEvents ReadTimeDate As System.Windows.Forms.Button
+    Friend WithEvents SetTimeDate As System.Windows.Forms.Button
+    Friend WithEvents SetSensorType As System.Windows.Forms.ComboBox
+    Friend WithEvents readsn As System.Windows.Forms.Button
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents SetTCType As System.Windows.Forms.ComboBox
+    Friend WithEvents saveasbar As System.Windows.Forms.Button
+    Friend WithEvents openbar As System.Windows.Forms.Button
+    Friend WithEvents loadbar As System.Windows.Forms.Button
+    Friend WithEvents OpenFileDialog2 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog2 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents OpenFileDialog3 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog3 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents PageSetupDialog1 As System.Windows.Forms.PageSetupDialog
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents PrintDocument1 As System.Drawing.Printing.PrintDocument
+    Friend WithEvents readsn1 As System.Windows.Forms.TextBox
+    Friend WithEvents scale1 As System.Windows.Forms.TextBox
+    Friend WithEvents tctype As System.Windows.Forms.TextBox
+    Friend WithEvents Timedate As System.Windows.Forms.TextBox
+    Friend WithEvents TextBoxSetSerNo As System.Windows.Forms.TextBox
+    Friend WithEvents setsn As System.Windows.Forms.Button
+    Friend WithEvents CheckBoxTransBarcode As System.Windows.Forms.CheckBox
+    Friend WithEvents TextBoxSetInstName As System.Windows.Forms.TextBox
+    Friend WithEvents toggleswitch As System.Windows.Forms.Button
+
+End Class

@@ -1,0 +1,64 @@
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ConnStatus As System.Windows.Forms.TextBox
+    Friend WithEvents savebarcodefile As System.Windows.Forms.Button
+    Friend WithEvents openbarcodefile As System.Windows.Forms.Button
+    Friend WithEvents TextBoxBarCodes As System.Windows.Forms.TextBox
+    Friend WithEvents printbarcodelist As System.Windows.Forms.Button
+    Friend WithEvents clearprintbarcode As System.Windows.Forms.Button
+    Friend WithEvents OpenFileDialog4 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents SaveFileDialog4 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents discover2 As System.Windows.Forms.Button
+    Friend WithEvents TextBoxDiscov2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents ClearAllMem As System.Windows.Forms.Button
+    Friend WithEvents LogCounter2 As System.Windows.Forms.TextBox
+    Friend WithEvents TextBox4 As System.Windows.Forms.RichTextBox
+    Friend WithEvents VersionTxtBox As System.Windows.Forms.TextBox
+    Friend WithEvents clearSetup As System.Windows.Forms.Button
+    Friend WithEvents Datestr As System.Windows.Forms.Label
+    Friend WithEvents timestr As System.Windows.Forms.Label
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents BTPass As System.Windows.Forms.TextBox
+    Friend WithEvents BTconfig As System.Windows.Forms.Button
+    Friend WithEvents ThermoLog As System.Windows.Forms.Button
+    Friend WithEvents BaudRate As System.Windows.Forms.Button
+    Friend WithEvents ThermoBar As System.Windows.Forms.Button
+    Friend WithEvents RemComm As System.Windows.Forms.Button
+    Friend WithEvents discoverbtconfig As System.Windows.Forms.Button
+    Friend WithEvents ButtonConnBT As System.Windows.Forms.Button
+    Friend WithEvents USBtab As System.Windows.Forms.TabPage
+    Friend WithEvents lvdevices As System.Windows.Forms.ListView
+    Friend WithEvents enumerate As System.Windows.Forms.Button
+    Friend WithEvents chfriendlyname As System.Windows.Forms.ColumnHeader
+    Friend WithEvents chport As System.Windows.Forms.ColumnHeader
+    Friend WithEvents connstat4 As System.Windows.Forms.TextBox
+    Friend WithEvents Disconnect3 As System.Windows.Forms.Button
+    Friend WithEvents connect3 As System.Windows.Forms.Button
+    Friend WithEvents usb As System.Windows.Forms.CheckBox
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Label33 As System.Windows.Forms.Label
+    Friend WithEvents Label32 As System.Windows.Forms.Label
+    Friend WithEvents lowlimit As System.Windows.Forms.TextBox
+    Friend WithEvents highlimit As System.Windows.Forms.TextBox
+    Friend WithEvents prtalm As System.Windows.Forms.Button
+    Friend WithEvents alarm1 As System.Windows.Forms.Button
+    Friend WithEvents prtdelal As System.Windows.Forms.Button
+    Friend WithEvents PRTLEGALARM As System.Windows.Forms.Button
+    Friend WithEvents masteralarm As System.Windows.Forms.CheckBox
+    Friend WithEvents Alarms As System.Windows.Forms.TabPage
+    Friend WithEvents clalm As System.Windows.Forms.Button
+    Friend WithEvents downloadal As System.Windows.Forms.Button
+    Friend WithEvents uploadal As System.Windows.Forms.Button
+    Friend WithEvents saveasal As System.Windows.Forms.Button
+    Friend WithEvents openal As System.Windows.Forms.Button
+    Friend WithEvents alcounter10 As System.Windows.Forms.TextBox
+    Friend WithEvents Check As System.Windows.Forms.Button
+    Friend WithEvents alcounter11 As System.Windows.Forms.TextBox
+    Friend WithEvents clearalarms3 As System.Windows.Forms.Button
+    Friend WithEvents HiAlLbl As System.Windows.Forms.Label
+
+End Class
