@@ -605,7 +605,6 @@ Partial Public Class Form1
 
         readheader.Text = readheader.Text + TextBox40.Text
     End Sub
-    Public Property DataGridView1 As Object
 
     Private Sub recprintadd()
 
