@@ -1,0 +1,57 @@
+' Test helper: device stand-ins started in this process and listed for the wcl stand-in, and the
+' steps a user takes from the program's start to reach one of them.
+Public Class Rig
+    Implements IDisposable
+
+    Private ReadOnly devices As New Dictionary(Of instrument.StandIn, Integer)
+    Private ReadOnly lines As New List(Of String)
+    Private ReadOnly listPath As String = Path.GetTempFileName()
+
+    ''' <summary>Starts a stand-in (options as on its command line) under a Bluetooth name.</summary>
+    Public Function Add(ByVal name As String, ByVal ParamArray options() As String) As instrument.StandIn
+        Dim device As New instrument.StandIn(options)
+        devices(device) = device.Start()
+        List(String.Format("bluetooth,(00:80:25:00:00:{0:00}),{1}", devices.Count, name), device)
+        Return device
+    End Function
+
+    ''' <summary>Lists a started stand-in on a COM port too.</summary>
+    Public Sub AddSerial(ByVal comPort As Integer, ByVal name As String, ByVal device As instrument.StandIn)
+        List("serial," & comPort & "," & name, device)
+    End Sub
+
+    Private Sub List(ByVal line As String, ByVal device As instrument.StandIn)
+        lines.Add(line & ",127.0.0.1:" & devices(device))
+        File.WriteAllLines(listPath, lines)
+        Environment.SetEnvironmentVariable("WCL_DEVICES", listPath)
+    End Sub
+
+    ''' <summary>Loads the API, picks the radio and runs a discovery from the Discovery tab.</summary>
+    Public Shared Sub Discover(ByVal form As Form1)
+        Ui.Click(form.btAPILoad)
+        CType(form.Controls.Find("lvRadios", True)(0), ListView).Items(0).Selected = True
+        Ui.Click(form.btDiscovery)
+        Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text.StartsWith("Discovery Complete")))
+    End Sub
+
+    ''' <summary>Discovers, then chooses the instrument of that type in InstDiscGrid and waits for the start-up reads to end.</summary>
+    Public Shared Sub Connect(ByVal form As Form1, ByVal type As String, ByVal device As instrument.StandIn)
+        Discover(form)
+        Dim row = form.InstDiscGrid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(0).Value) = type).Index
+        Ui.ClickCell(form.InstDiscGrid, row)
+        Assert.True(Ui.WaitFor(Function() Said(device, ":74")))
+        Ui.Pump()
+    End Sub
+
+    ''' <summary>True when the stand-in has received the command.</summary>
+    Public Shared Function Said(ByVal device As instrument.StandIn, ByVal command As String) As Boolean
+        Return device.Log.Contains("< " & command)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each device In devices.Keys
+            device.Stop()
+        Next
+        File.Delete(listPath)
+    End Sub
+End Class
