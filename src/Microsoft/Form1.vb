@@ -169,10 +169,12 @@ Partial Public Class Form1
 
         ' RowCount - 2 leaves out the last grid row, which DataGridView keeps as the empty
         ' new-row entry when users may add rows.
-        For i = 0 To DataGridView1.RowCount - 2
-            For j = 0 To DataGridView1.ColumnCount - 1
-                For k As Integer = 1 To DataGridView1.Columns.Count
+        For i = 0 To DataGridView2.RowCount - 2
+            For j = 0 To DataGridView2.ColumnCount - 1
+                For k As Integer = 1 To DataGridView2.Columns.Count
+                    xlWorkSheet.Cells(1, k) = DataGridView2.Columns(k - 1).HeaderText
                 Next
+                xlWorkSheet.Cells(i + 2, j + 1) = DataGridView2(j, i).Value
             Next
         Next
 

@@ -1,0 +1,56 @@
+' Stand-in for the Excel automation classes that ExportToExcel calls. These machines have no
+' Office, so the workbook is written as a real .xlsx file by ClosedXML.
+Namespace Microsoft
+    Partial Friend Class Office
+        Partial Friend Class Interop
+            Partial Friend Class Excel
+                Partial Friend Class Application
+                    ''' <summary>
+                    ''' Excel's Workbooks collection; its Add is the only member called.
+                    ''' </summary>
+                    Public Function Workbooks() As Application
+                        Return Me
+                    End Function
+
+                    ''' <summary>
+                    ''' A new workbook holds one empty sheet, named as Excel names it.
+                    ''' </summary>
+                    Public Function Add(ByVal template As Object) As Workbook
+                        Dim book As New ClosedXML.Excel.XLWorkbook()
+                        book.AddWorksheet("Sheet1")
+                        Return New Workbook With {.Book = book}
+                    End Function
+
+                    Public Sub Quit()
+                    End Sub
+                End Class
+
+                Partial Friend Class Workbook
+                    Public Book As ClosedXML.Excel.XLWorkbook
+
+                    Public Function Sheets(ByVal name As String) As Worksheet
+                        Return New Worksheet With {.Sheet = Book.Worksheet(name)}
+                    End Function
+
+                    Public Sub Close()
+                        Book.Dispose()
+                    End Sub
+                End Class
+
+                Partial Friend Class Worksheet
+                    Public Sheet As ClosedXML.Excel.IXLWorksheet
+
+                    Public WriteOnly Property Cells(ByVal row As Integer, ByVal column As Integer) As Object
+                        Set(ByVal value As Object)
+                            Sheet.Cell(row, column).Value = ClosedXML.Excel.XLCellValue.FromObject(value)
+                        End Set
+                    End Property
+
+                    Public Sub SaveAs(ByVal path As String)
+                        Sheet.Workbook.SaveAs(path)
+                    End Sub
+                End Class
+            End Class
+        End Class
+    End Class
+End Namespace

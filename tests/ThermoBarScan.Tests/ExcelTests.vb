@@ -1,0 +1,29 @@
+Public Class ExcelTests
+    <Fact>
+    Public Sub ExcelButtonWritesTheDownloadedRecordsToAWorkbook()
+        Dim scans = Path.GetTempFileName()
+        File.WriteAllLines(scans, {"ABC123,23.4,C,01/02/26,10:11:12,H", "XYZ9,-5.5,C,02/02/26,11:12:13,O"})
+        Using rig As New Rig
+            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo", "--scans", scans)
+            Dim form = Ui.Open()
+            Try
+                Rig.Connect(form, "ThermoBar", thermoBar)
+                Ui.Click(form.getdata)
+                Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Ready"))
+                File.Delete("C:\thermobarexcel.xlsx")
+                Ui.Click(form.Excel)
+                Assert.Contains("You can find the file C:\thermobarexcel.xlsx", Ui.Shown)
+                Using book As New ClosedXML.Excel.XLWorkbook("C:\thermobarexcel.xlsx")
+                    Dim sheet = book.Worksheet("sheet1")
+                    Assert.Equal(form.DataGridView2.Columns(0).HeaderText, sheet.Cell(1, 1).GetString())
+                    Assert.Equal("ABC123", sheet.Cell(2, 8).GetString())
+                    Assert.Equal(" 23.4", sheet.Cell(2, 5).GetString())
+                    Assert.Equal("OK", sheet.Cell(3, 7).GetString())
+                    Assert.True(sheet.Cell(4, 1).IsEmpty())
+                End Using
+            Finally
+                Ui.Close(form)
+            End Try
+        End Using
+    End Sub
+End Class
