@@ -90,28 +90,7 @@ export PATH=$repo/stubs/bin:$PATH
 export URL_OPENER_LOG=${URL_OPENER_LOG:-$logs/urls.log}
 
 # --- report printing: a CUPS queue that prints to PDF, when no printer exists
-setup_printing() {
-    local ppd=/usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd i
-    if ! command -v cupsd > /dev/null || ! command -v lpstat > /dev/null || ! command -v lpadmin > /dev/null; then
-        echo "run.sh: no cups; reports cannot be printed"
-        return 0
-    fi
-    if ! lpstat -r 2> /dev/null | grep -q 'is running'; then
-        cupsd > /dev/null 2>&1 || true
-        for i in $(seq 50); do
-            lpstat -r 2> /dev/null | grep -q 'is running' && break
-            sleep 0.1
-        done
-    fi
-    if lpstat -p 2> /dev/null | grep -q '^printer '; then return 0; fi
-    if [ ! -f "$ppd" ] || ! lpadmin -p PDF -E -v cups-pdf:/ -P "$ppd" > /dev/null 2>&1 ||
-        ! lpadmin -d PDF > /dev/null 2>&1; then
-        echo "run.sh: could not add the PDF printer; reports cannot be printed"
-        return 0
-    fi
-    echo "run.sh: added the CUPS printer PDF (cups-pdf); reports print to PDF files, see Out in /etc/cups/cups-pdf.conf"
-}
-setup_printing
+bash "$here/printer.sh"
 
 [ -n "${DISPLAY:-}" ] || echo "run.sh: no DISPLAY; on a headless machine run: xvfb-run -a bash stubs/run.sh" >&2
 
