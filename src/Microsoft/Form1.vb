@@ -105,10 +105,7 @@ Partial Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' Both SetTimeDate and remcomv4 clicks send the same command.
-    ''' </summary>
-    Private Sub remcomv4_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles SetTimeDate.Click, remcomv4.Click
+    Private Sub remcomv4_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles remcomv4.Click
         str = "^#^$^*"
         Call send2()
         recdat = 19
