@@ -533,8 +533,8 @@ Partial Public Class Form1
 
     Private Sub tctypea()
         ' The device reply "v" is shown as "mV". Any other reply is shown as sent.
-        If StrTemp = "v" Then StrTemp = "mV"
-        tctype.Text = StrTemp
+        If Str1 = "v" Then Str1 = "mV"
+        tctype.Text = Str1
 
     End Sub
     Private Sub scale1a()
