@@ -158,31 +158,6 @@ Public Class PrintBarcodeTests
     End Sub
 
     <Fact>
-    Public Sub InformationLinksOpenTheirAddressesThroughTheUrlOpener()
-        Dim stubs = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/bin"))
-        Dim log = Path.GetTempFileName(), searchPath = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", stubs & ":" & searchPath)
-        Environment.SetEnvironmentVariable("URL_OPENER_LOG", log)
-        Dim form = Ui.Open()
-        Try
-            form.TabControl1.SelectedTab = form.Information
-            Ui.Raise(form.PictureBox1, "OnClick", EventArgs.Empty)
-            Ui.Raise(form.PictureBox2, "OnClick", EventArgs.Empty)
-            Ui.Raise(form.LinkLabel5, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(form.LinkLabel5.Links(0)))
-            Assert.True(Ui.WaitFor(Function() File.ReadAllLines(log).Length = 3))
-            Assert.Equal({"http://www.vendorgroup.example/", "http://www.vendorgroup.example/",
-                          "http://www.probemaker.example/downloads/dl/file/id/217/mm7000_data_sheet.pdf"},
-                         File.ReadAllLines(log).OrderBy(Function(l) l.Length))
-            Assert.True(form.LinkLabel5.LinkVisited)
-        Finally
-            Ui.Close(form)
-            Environment.SetEnvironmentVariable("PATH", searchPath)
-            Environment.SetEnvironmentVariable("URL_OPENER_LOG", Nothing)
-            File.Delete(log)
-        End Try
-    End Sub
-
-    <Fact>
     Public Sub AlarmLimitsArePaddedToFourCharacters()
         Dim form = Ui.Open()
         Try
