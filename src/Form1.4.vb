@@ -450,8 +450,7 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Asks before writing the PC clock to the instrument. Whether or not the user agrees, it then
-    ''' requests the model code with ":74".
+    ''' Asks before writing the PC clock to the instrument; correcttime then requests the model code.
     ''' </summary>
     Private Sub correcttime2()
         Dim response As MsgBoxResult
@@ -478,10 +477,6 @@ Partial Public Class Form1
 
 
         End If
-        recdat = 39
-
-        str = ":74"
-        send1()
 
     End Sub
     ''' <summary>
