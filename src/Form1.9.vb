@@ -598,10 +598,11 @@ Partial Public Class Form1
             SaveFileDialog3.Filter = "csv files (*.csv)|*.csv"
             SaveFileDialog3.ShowDialog()
 
-            For i = 0 To InstDiscGrid.Rows.Count - 1 Step 1
+            For i = 0 To InstDiscGrid.Rows.Count - 2 Step 1
 
                 ' Column order is type, columns 1 and 2, then address. openconfig2 reads the
-                ' fields back in this order.
+                ' fields back in this order. The last grid row, the empty new-row entry, is
+                ' left out.
                 a = a + InstDiscGrid.Item(0, i).Value + "," + InstDiscGrid.Item(1, i).Value + "," + InstDiscGrid.Item(2, i).Value + "," + InstDiscGrid.Item(3, i).Value + vbCrLf
 
 
