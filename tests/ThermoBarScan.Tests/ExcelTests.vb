@@ -3,11 +3,8 @@ Public Class ExcelTests
     Public Sub ExcelButtonWritesTheDownloadedRecordsToAWorkbook()
         Dim scans = Path.GetTempFileName()
         File.WriteAllLines(scans, {"ABC123,23.4,C,01/02/26,10:11:12,H", "XYZ9,-5.5,C,02/02/26,11:12:13,O"})
-        Using rig As New Rig
-            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo", "--scans", scans)
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "ThermoBar", thermoBar)
+        Rig.WithInstrument(
+            Sub(form, thermoBar)
                 Ui.Click(form.getdata)
                 Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Ready"))
                 File.Delete("C:\thermobarexcel.xlsx")
@@ -21,9 +18,7 @@ Public Class ExcelTests
                     Assert.Equal("OK", sheet.Cell(3, 7).GetString())
                     Assert.True(sheet.Cell(4, 1).IsEmpty())
                 End Using
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub, "--scans", scans)
+        File.Delete(scans)
     End Sub
 End Class

@@ -1,8 +1,7 @@
 Public Class PrintBarcodeTests
     ''' <summary>Loads the API and picks the radio on the Select Bluetooth tab, then discovers from the Print Barcodes tab.</summary>
     Private Shared Sub DiscoverPrinter(ByVal form As Form1)
-        Ui.Click(form.btAPILoad)
-        CType(form.Controls.Find("lvRadios", True)(0), ListView).Items(0).Selected = True
+        Rig.LoadRadio(form)
         Ui.Click(form.discover2)
         Assert.True(Ui.WaitFor(Function() form.Lbprinter2.Items.Count > 0))
     End Sub

@@ -26,10 +26,15 @@ Public Class Rig
         Environment.SetEnvironmentVariable("WCL_DEVICES", listPath)
     End Sub
 
-    ''' <summary>Loads the API, picks the radio and runs a discovery from the Discovery tab.</summary>
-    Public Shared Sub Discover(ByVal form As Form1)
+    ''' <summary>Loads the API and picks the radio on the Select Bluetooth tab.</summary>
+    Public Shared Sub LoadRadio(ByVal form As Form1)
         Ui.Click(form.btAPILoad)
         CType(form.Controls.Find("lvRadios", True)(0), ListView).Items(0).Selected = True
+    End Sub
+
+    ''' <summary>Loads the API, picks the radio and runs a discovery from the Discovery tab.</summary>
+    Public Shared Sub Discover(ByVal form As Form1)
+        LoadRadio(form)
         Ui.Click(form.btDiscovery)
         Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text.StartsWith("Discovery Complete")))
     End Sub
@@ -41,6 +46,20 @@ Public Class Rig
         Ui.ClickCell(form.InstDiscGrid, row)
         Assert.True(Ui.WaitFor(Function() Said(device, ":74")))
         Ui.Pump()
+    End Sub
+
+    ''' <summary>Runs a job on the program connected to a ThermoBar stand-in started with these options.</summary>
+    Public Shared Sub WithInstrument(ByVal job As Action(Of Form1, instrument.StandIn), ByVal ParamArray options() As String)
+        Using rig As New Rig
+            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo", options)
+            Dim form = Ui.Open()
+            Try
+                Connect(form, "ThermoBar", thermoBar)
+                job(form, thermoBar)
+            Finally
+                Ui.Close(form)
+            End Try
+        End Using
     End Sub
 
     ''' <summary>True when the stand-in has received the command.</summary>

@@ -2,23 +2,10 @@
 Public Class SetupTests
     Private Shared ReadOnly inv As Globalization.CultureInfo = Globalization.CultureInfo.InvariantCulture
 
-    Private Shared Sub WithInstrument(ByVal job As Action(Of Form1, instrument.StandIn), ByVal ParamArray options() As String)
-        Using rig As New Rig
-            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo", options)
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "ThermoBar", thermoBar)
-                job(form, thermoBar)
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
-    End Sub
-
     <Fact>
     Public Sub ReadTimeDateShowsTheInstrumentClockAndSetTimeDateSetsItToThePcs()
         Ui.Answer("No")     ' the start-up question about the instrument's clock, three days ahead
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 Ui.Click(form.ReadTimeDate)
                 Assert.True(Ui.WaitFor(Function() form.Timedate.Text.Length = 17))
@@ -33,7 +20,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub ReadTCtypeShowsTheSensorAndChoosingOneSetsIt()
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 Ui.Click(form.ReadTCtype)
                 Assert.True(Ui.WaitFor(Function() form.tctype.Text = "K"))
@@ -49,7 +36,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub ReadscaleShowsTheScaleAndChoosingOneSetsIt()
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 Ui.Click(form.Readscale)
                 Assert.True(Ui.WaitFor(Function() form.scale1.Text = "C"))
@@ -61,7 +48,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub ReadinstnameShowsTheNameAndSetinstnameSetsItPadded()
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 Ui.Click(form.readinstname)
                 Assert.True(Ui.WaitFor(Function() form.TextBoxReadInstName.Text = "BAR1      "))
@@ -74,7 +61,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub AutoSwitchQueryAndToggleShowTheSwitch()
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 Ui.Click(form.autoswitchquery)
                 Assert.True(Ui.WaitFor(Function() form.TextBoxAutoSw.Text = "1"))
@@ -87,7 +74,7 @@ Public Class SetupTests
     <Fact>
     Public Sub BattpowerShowsOk()
         ' The stand-in's battery is always good, so only "Ok" is reached.
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 Ui.Click(form.Battpower)
                 Assert.True(Ui.WaitFor(Function() form.TextBoxBatPower.Text = "Ok"))
@@ -96,7 +83,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub PrintHeaderIsReadAndSetPadded()
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 Ui.Click(form.readprintheader)
                 Assert.True(Ui.WaitFor(Function() form.readheader.Text = New String(" "c, 24)))
@@ -109,7 +96,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub ClearSetupEmptiesTheReadBoxes()
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 Ui.Click(form.Readscale)
                 Assert.True(Ui.WaitFor(Function() form.scale1.Text = "C"))
@@ -123,7 +110,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub PasswordShowsCalibrationSerialNumberAndClearAllMemory()
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 form.password1.Text = "1234"
                 Ui.Click(form.password)
@@ -143,7 +130,7 @@ Public Class SetupTests
 
     <Fact>
     Public Sub SetupRefusesLongNamesAndHeadersAWrongSerialNumberAndANoToClearing()
-        WithInstrument(
+        Rig.WithInstrument(
             Sub(form, thermoBar)
                 form.TextBoxSetInstName.Text = "ELEVEN CHAR"
                 Ui.Click(form.setinstname)
