@@ -130,6 +130,24 @@ Friend Class Instrument
     End Function
 
     ''' <summary>
+    ''' Reads CSV lines "barcode,high,low[,hmsg,lmsg]" with the limits as the instrument keeps them
+    ''' ([G]tenths, a bare "G" with an empty low, or "X" as high for a deleted slot), so that a run can
+    ''' begin with alarms the protocol cannot make (a full list, a deleted slot). Returns the line to log.
+    ''' </summary>
+    Public Function LoadAlarms(path As String) As String
+        For Each line As String In File.ReadAllLines(path)
+            If line.Trim() = "" Then Continue For
+            Dim f As String() = line.Split(","c)
+            Dim a As Alarm = If(f.Length < 3, Nothing, Alarm.Parse(f(1) & "," & f(2)))
+            If a Is Nothing Then Throw New ArgumentException(path & ": want barcode,high,low[,hmsg,lmsg] in " & line)
+            a.Barcode = f(0)
+            If f.Length > 4 Then a.HighMessage = f(3) : a.LowMessage = f(4)
+            alarms.Add(a)
+        Next
+        Return String.Format("loaded {0} alarms from {1}", alarms.Count, path)
+    End Function
+
+    ''' <summary>
     ''' serial,HH:MM:SS,DD/MM/YY,temperature,scale,barcode CR LF record-number,alarm code, then the
     ''' terminator (";" in a download, "?" for :X).
     ''' </summary>

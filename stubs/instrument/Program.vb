@@ -7,7 +7,7 @@ Public Module Program
 
     Private Const Usage As String =
         "usage: instrument [--port N] [--serial 123456] [--name NAME] [--model 0|1]" & vbLf &
-        "                  [--clock-offset SECONDS] [--scans FILE] [--live TEMP] [--log FILE] [--printer]"
+        "                  [--clock-offset SECONDS] [--scans FILE] [--alarms FILE] [--live TEMP] [--log FILE] [--printer]"
 
     Public Function Main(args As String()) As Integer
         If Array.IndexOf(args, "--help") >= 0 OrElse Array.IndexOf(args, "-h") >= 0 Then

@@ -27,6 +27,7 @@ Public Class StandIn
         Dim model As Integer = 0
         Dim offset As Double = 0
         Dim scansFile As String = Nothing
+        Dim alarmsFile As String = Nothing
         Dim live As Double = 21.0
 
         Dim i As Integer = 0
@@ -58,6 +59,8 @@ Public Class StandIn
                     End If
                 Case "--scans"
                     scansFile = nextValue()
+                Case "--alarms"
+                    alarmsFile = nextValue()
                 Case "--live"
                     If Not Double.TryParse(nextValue(), NumberStyles.Float, CultureInfo.InvariantCulture, live) Then
                         Throw New ArgumentException("--live takes a temperature")
@@ -73,6 +76,7 @@ Public Class StandIn
         If Not printerMode Then
             device = New Instrument(serial, name, model, TimeSpan.FromSeconds(offset), live, AddressOf Note)
             If scansFile IsNot Nothing Then startNotes.AddRange(device.LoadScans(scansFile))
+            If alarmsFile IsNot Nothing Then startNotes.Add(device.LoadAlarms(alarmsFile))
         End If
     End Sub
 
