@@ -124,16 +124,16 @@ Partial Public Class Form1
             remaining = remaining.Remove(0, stf + 1)
 
             stf = remaining.IndexOf(",")
-            If stf > 0 Then str2 = remaining.Substring(0, stf)
-            If stf > 0 Then alval(t, 5) = str2
-            If stf > 0 Then AlarmDataGridView.Item(5, t - 1).Value = str2
-            If stf > 0 Then remaining = remaining.Remove(0, stf + 1)
+            If stf >= 0 Then str2 = remaining.Substring(0, stf)
+            If stf >= 0 Then alval(t, 5) = str2
+            If stf >= 0 Then AlarmDataGridView.Item(5, t - 1).Value = str2
+            If stf >= 0 Then remaining = remaining.Remove(0, stf + 1)
             stf = remaining.IndexOf(ControlChars.Cr)
-            If stf > 0 Then str2 = remaining.Substring(0, stf)
-            If stf > 0 Then alval(t, 6) = str2
-            If stf > 0 Then AlarmDataGridView.Item(6, t - 1).Value = str2
+            If stf >= 0 Then str2 = remaining.Substring(0, stf)
+            If stf >= 0 Then alval(t, 6) = str2
+            If stf >= 0 Then AlarmDataGridView.Item(6, t - 1).Value = str2
             ' Skipping stf + 2 drops the CR and the LF after it.
-            If stf > 0 Then remaining = remaining.Remove(0, stf + 2)
+            If stf >= 0 Then remaining = remaining.Remove(0, stf + 2)
             t = t + 1
         Loop
         ' t has moved one past the last record read, so t - 1 is the record count.
