@@ -528,8 +528,11 @@ Partial Public Class Form1
         Dim noal As Integer = alcounter10.Text
 
 
-        ' Reply "1" ends the upload at the 300-alarm limit.
+        ' Reply "1" ends the upload at the 300-alarm limit, with the values turned back to degrees.
         If Str1 = "1" Then
+            If convswitch Then
+                convertfrombar()
+            End If
             MsgBox("The Alarms limit has been reached (300 Alarms)")
             MainMessageBox.Text = "Ready"
             Str1 = ""
