@@ -316,8 +316,9 @@ Partial Public Class Form1
         Str1 = ascii.GetString(e.Data)
 
         TextBox40.Text = Str1
-        ' These are separate Ifs in ascending order. A handler that raises recdat causes the later
-        ' handler to run in the same event: txtdataa moves 6 to 22, so textdata4 runs at once,
+        ' These are separate Ifs in ascending order, but 27 after 32 so that the re-upload that
+        ' downloadal3 starts with ":51" waits for its reply. A handler that raises recdat causes the
+        ' later handler to run in the same event: txtdataa moves 6 to 22, so textdata4 runs at once,
         ' after txtdataa has emptied Str1.
         If recdat = 1 Then sn2()
         If recdat = 2 Then timedatea()
@@ -353,12 +354,12 @@ Partial Public Class Form1
         If recdat = 25 Then alarmcounter()
 
         If recdat = 26 Then downloadal2()
-        If recdat = 27 Then downloadal3()
         If recdat = 28 Then uploadal4()
         If recdat = 29 Then clrstatus2()
 
         If recdat = 31 Then mdownload2()
         If recdat = 32 Then clearbuff()
+        If recdat = 27 Then downloadal3()
         If recdat = 33 Then clearbuff2()
         If recdat = 34 Then uploadal5()
         If recdat = 35 Then uploadal6()
