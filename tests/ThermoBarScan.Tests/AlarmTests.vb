@@ -3,11 +3,8 @@ Public Class AlarmTests
     Public Sub OpenSaveCheckAndClearTheAlarmList()
         Dim lines = {"A1,25.5,10,,hot,cold", "B2,70,60,G,legh,legl"}
         Dim csv = TempCsv(lines), saved = Path.GetTempFileName() & ".csv"
-        Using rig As New Rig
-            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo")
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "ThermoBar", thermoBar)
+        Rig.WithInstrument(
+            Sub(form, thermoBar)
                 Ui.Answer(csv)
                 Ui.Click(form.openal)
                 Assert.Equal("2", form.alcounter10.Text)
@@ -22,38 +19,26 @@ Public Class AlarmTests
                 Ui.Click(form.clalm)
                 Assert.Equal(1, form.AlarmDataGridView.Rows.Count)
                 Assert.Equal("", form.alcounter10.Text)
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub UploadSendsEachAlarmInTenthsWithItsMessages()
-        Using rig As New Rig
-            Dim mm = rig.Add("TMEMM7100", "--model", "1")
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "MM7100", mm)
+        Rig.WithMM7100(
+            Sub(form, mm)
                 Ui.Answer(TempCsv("A1,25.5,10,,hot,cold", "B2,70,60,G,lh,ll"), "Yes")
                 Ui.Click(form.openal)
                 Ui.Click(form.uploadal)
                 Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Ready" AndAlso form.alcounter11.Text = "2"))
                 Assert.Equal({":51", ":65", ":61A1", ":630255,0100", ":66hot", ":67cold", ":62B2", ":63G0700,0600", ":66lh", ":67ll"}, Sent(mm))
                 Assert.Equal({"Do you want to clear alarms in  memory before upload?"}, Ui.Shown.Skip(1))
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub DownloadSkipsADeletedSlotAndOffersToUploadTheRestAgain()
-        Using rig As New Rig
-            Dim mm = rig.Add("TMEMM7100", "--model", "1", "--alarms", TempCsv("A1,0255,0100,hot,cold", "D9,X,0000,,", "B2,-050,-125,lh,ll"))
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "MM7100", mm)
+        Rig.WithMM7100(
+            Sub(form, mm)
                 Ui.Answer("OK", "Yes")
                 Ui.Click(form.downloadal)
                 Assert.True(Ui.WaitFor(Function() Rig.Said(mm, ":62B2") AndAlso form.MainMessageBox.Text = "Ready"))
@@ -62,19 +47,13 @@ Public Class AlarmTests
                 Assert.Equal({"B2", "-5", "-12.5", "", "lh", "ll"}, Row(form, 1))
                 Assert.Equal({":73", ":42", ":71", ":72", ":72", ":72", ":51", ":65", ":61A1", ":630255,0100", ":66hot", ":67cold",
                               ":62B2", ":63-050,-125", ":66lh", ":67ll"}, Sent(mm))
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub, "--alarms", TempCsv("A1,0255,0100,hot,cold", "D9,X,0000,,", "B2,-050,-125,lh,ll"))
     End Sub
 
     <Fact>
     Public Sub ClearInstrumentAlarmsOnlyAfterYes()
-        Using rig As New Rig
-            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo", "--alarms", TempCsv("A1,0255,0100"))
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "ThermoBar", thermoBar)
+        Rig.WithInstrument(
+            Sub(form, thermoBar)
                 Ui.Answer("No")
                 Ui.Click(form.clearalarms3)
                 Ui.Pump()
@@ -85,19 +64,13 @@ Public Class AlarmTests
                 Ui.Click(form.downloadal)
                 Assert.True(Ui.WaitFor(Function() Ui.Shown.Contains("No alarms in instrument")))
                 Assert.Equal({":52", ":73", ":42"}, Sent(thermoBar))
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub, "--alarms", TempCsv("A1,0255,0100"))
     End Sub
 
     <Fact>
     Public Sub GlobalAlarmsUploadDownloadAndDelete()
-        Using rig As New Rig
-            Dim mm = rig.Add("TMEMM7100", "--model", "1")
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "MM7100", mm)
+        Rig.WithMM7100(
+            Sub(form, mm)
                 Ui.Click(form.GlobalAlarms)
                 Assert.True(form.hmaster.Visible AndAlso form.uloadm.Visible AndAlso Not form.AlarmDataGridView.Visible)
                 form.hmaster.Text = "50" : form.lmaster.Text = "60"
@@ -122,19 +95,13 @@ Public Class AlarmTests
                 Ui.Click(form.dloadm)
                 Assert.True(Ui.WaitFor(Function() Ui.Shown.Contains("There are no master alarms to download")))
                 Assert.Equal({":640600,-050", ":68gh", ":69gl", ":73", ":73", ":42", ":53", ":73"}, Sent(mm))
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub ConvertToAndFromTenths()
-        Using rig As New Rig
-            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo")
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "ThermoBar", thermoBar)
+        Rig.WithInstrument(
+            Sub(form, thermoBar)
                 Ui.Answer(TempCsv("C1,25.5,0.3,,a,b", "C2,5,-5,,a,b", "C3,-0.5,-12.5,,a,b", "C4,999.9,-50,,a,b", "C5,0,-0.3,,a,b"), "No")
                 Ui.Click(form.openal)
                 Ui.Click(form.uploadal)
@@ -153,19 +120,13 @@ Public Class AlarmTests
                 Assert.True(Ui.WaitFor(Function() form.alcounter11.Text = "5" AndAlso form.MainMessageBox.Text = "Ready"))
                 Assert.Equal({"25.5", "0.3", "5", "-5", "-0.5", "-12.5", "999.9", "-50", "0", "-0.3"},
                              Enumerable.Range(0, 5).SelectMany(Function(r) Row(form, r).Skip(1).Take(2)))
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub AlarmChecksShowEachFaultAndStopTheUpload()
-        Using rig As New Rig
-            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo")
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "ThermoBar", thermoBar)
+        Rig.WithInstrument(
+            Sub(form, thermoBar)
                 Ui.Click(form.Check)
                 Ui.Click(form.uploadal)
                 Assert.Equal({"No alarms to check", "No alarms to upload"}, Ui.Shown)
@@ -182,10 +143,7 @@ Public Class AlarmTests
                 Assert.Equal(faults.Concat({" Fix errors before attempting to upload alarms"}), Ui.Shown)
                 Ui.Pump()
                 Assert.Empty(Sent(thermoBar))
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub)
     End Sub
 
     <Fact>
@@ -205,11 +163,8 @@ Public Class AlarmTests
 
     <Fact>
     Public Sub UploadStopsWhenTheInstrumentHolds300AlarmsAndWorksAfterAClear()
-        Using rig As New Rig
-            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo", "--alarms", TempCsv(Enumerable.Range(1, 300).Select(Function(n) "F" & n & ",0300,0200").ToArray()))
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "ThermoBar", thermoBar)
+        Rig.WithInstrument(
+            Sub(form, thermoBar)
                 Ui.Answer(TempCsv("N1,30,20,,a,b"), "No")
                 Ui.Click(form.openal)
                 Ui.Click(form.uploadal)
@@ -221,19 +176,13 @@ Public Class AlarmTests
                 Ui.Click(form.uploadal)
                 Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Ready" AndAlso form.alcounter11.Text = "1"))
                 Assert.Equal({":65", ":61N1", ":52", ":65", ":61N1", ":630300,0200"}, Sent(thermoBar))
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub, "--alarms", TempCsv(Enumerable.Range(1, 300).Select(Function(n) "F" & n & ",0300,0200").ToArray()))
     End Sub
 
     <Fact>
     Public Sub DownloadReadsLegionellaLinesAndTheGlobalLegionellaAlarm()
-        Using rig As New Rig
-            Dim mm = rig.Add("TMEMM7100", "--model", "1", "--alarms", TempCsv("L1,G,,lh,ll", "L2,G0600,0500,,"))
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, "MM7100", mm)
+        Rig.WithMM7100(
+            Sub(form, mm)
                 Ui.Click(form.GlobalAlarms)
                 form.mahmess.Text = "gh" : form.malmess.Text = "gl"
                 Ui.Click(form.uplegal)
@@ -245,10 +194,7 @@ Public Class AlarmTests
                 Assert.Equal({"L1", "", "", "G", "lh", "ll"}, Row(form, 0))
                 Assert.Equal({"L2", "60", "50", "G", "", ""}, Row(form, 1))
                 Assert.Equal({":64G,", ":68gh", ":69gl"}, Sent(mm).Take(3))
-            Finally
-                Ui.Close(form)
-            End Try
-        End Using
+            End Sub, "--alarms", TempCsv("L1,G,,lh,ll", "L2,G0600,0500,,"))
     End Sub
 
     Private Shared Function TempCsv(ByVal ParamArray lines() As String) As String

@@ -50,12 +50,21 @@ Public Class Rig
 
     ''' <summary>Runs a job on the program connected to a ThermoBar stand-in started with these options.</summary>
     Public Shared Sub WithInstrument(ByVal job As Action(Of Form1, instrument.StandIn), ByVal ParamArray options() As String)
+        WithDevice("ZENVAROBarCodeThermo", "ThermoBar", job, options)
+    End Sub
+
+    ''' <summary>Runs a job on the program connected to an MM7100 stand-in (model code 1).</summary>
+    Public Shared Sub WithMM7100(ByVal job As Action(Of Form1, instrument.StandIn), ByVal ParamArray options() As String)
+        WithDevice("TMEMM7100", "MM7100", job, {"--model", "1"}.Concat(options).ToArray())
+    End Sub
+
+    Private Shared Sub WithDevice(ByVal name As String, ByVal type As String, ByVal job As Action(Of Form1, instrument.StandIn), ByVal options() As String)
         Using rig As New Rig
-            Dim thermoBar = rig.Add("ZENVAROBarCodeThermo", options)
+            Dim device = rig.Add(name, options)
             Dim form = Ui.Open()
             Try
-                Connect(form, "ThermoBar", thermoBar)
-                job(form, thermoBar)
+                Connect(form, type, device)
+                job(form, device)
             Finally
                 Ui.Close(form)
             End Try
