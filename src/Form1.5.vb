@@ -77,15 +77,13 @@ Partial Public Class Form1
                         Exit Sub
 
                     Else
-                        ' errcount2 toggles on every broken record. The first hit only drops the
-                        ' buffer; the second sends ":3" and raises errcount. Four broken replies
-                        ' therefore lead to two ":3" requests, and the fifth gives up with "Bad
-                        ' Data".
+                        ' errcount2 toggles on every broken record. Each broken reply sends ":3"
+                        ' and raises errcount, so after two ":3" requests the third broken reply
+                        ' gives up with "Bad Data".
                         If errcount2 = False Then
                             StrTemp = ""
 
                             errcount2 = True
-                            Exit Sub
                         Else
                             errcount2 = False
                         End If
