@@ -489,6 +489,7 @@ Partial Public Class Form1
             str = ":J"
             Str2 = ""
             send1()
+            recdat = 22
         Else
             StrTemp = ""
             MainMessageBox.Text = "Ready"
