@@ -8,17 +8,8 @@ Public Class DownloadTests
                                       Optional ByVal name As String = "ZENVAROBarCodeThermo", Optional ByVal type As String = "ThermoBar")
         Dim scansFile = Path.GetTempFileName()
         File.WriteAllLines(scansFile, scans)
-        Using rig As New Rig
-            Dim device = rig.Add(name, "--scans", scansFile, "--live", "23.5")
-            Dim form = Ui.Open()
-            Try
-                Rig.Connect(form, type, device)
-                body(form, device)
-            Finally
-                Ui.Close(form)
-                File.Delete(scansFile)
-            End Try
-        End Using
+        Rig.WithDevice(name, type, body, {"--scans", scansFile, "--live", "23.5"})
+        File.Delete(scansFile)
     End Sub
 
     Private Shared Sub Download(ByVal form As Form1)

@@ -58,7 +58,8 @@ Public Class Rig
         WithDevice("TMEMM7100", "MM7100", job, {"--model", "1"}.Concat(options).ToArray())
     End Sub
 
-    Private Shared Sub WithDevice(ByVal name As String, ByVal type As String, ByVal job As Action(Of Form1, instrument.StandIn), ByVal options() As String)
+    ''' <summary>Runs a job on the program connected to the instrument of that Bluetooth name and grid type.</summary>
+    Public Shared Sub WithDevice(ByVal name As String, ByVal type As String, ByVal job As Action(Of Form1, instrument.StandIn), ByVal options() As String)
         Using rig As New Rig
             Dim device = rig.Add(name, options)
             Dim form = Ui.Open()

@@ -73,6 +73,7 @@ Public Module Ui
     End Sub
 
     Private Sub dialogTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles dialogTimer.Tick
+        answered.RemoveWhere(Function(f) Not f.Visible)   ' Mono shows a file dialog's same window again
         For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso answered.Add(f)).ToArray()
             Dim text = dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Shown.Add(If(text Is Nothing, dialog.Text, CStr(text.GetValue(dialog))))
