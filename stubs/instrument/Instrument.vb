@@ -1,6 +1,6 @@
 ' Stands in, on machines that have no such device, for the thermometer-and-barcode instrument that
 ' ThermoBarScan talks to. This file keeps the instrument's state in memory and answers each
-' command of /work/shared/PROTOCOL.md from it; every reply is built from the state.
+' command of ../shared/PROTOCOL.md from it; every reply is built from the state.
 
 ''' <summary>One logged scan, as the instrument would have stored it.</summary>
 Friend Class Scan
