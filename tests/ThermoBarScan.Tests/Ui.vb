@@ -10,6 +10,8 @@ Public Module Ui
     Public Function Open() As Form1
         Shown.Clear()
         answers.Clear()
+        ' Mono's file dialogs start in the desktop folder and refuse every file while it is missing.
+        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         Dim form As New Form1
         form.Show()
         dialogTimer = New Timer With {.Interval = 50, .Enabled = True}
@@ -74,7 +76,7 @@ Public Module Ui
 
     Private Sub dialogTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles dialogTimer.Tick
         answered.RemoveWhere(Function(f) Not f.Visible)   ' Mono shows a file dialog's same window again
-        For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso answered.Add(f)).ToArray()
+        For Each dialog In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible AndAlso answered.Add(f)).ToArray()
             Dim text = dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
             Shown.Add(If(text Is Nothing, dialog.Text, CStr(text.GetValue(dialog))))
             Dim reply = If(answers.Count > 0, answers.Dequeue(), "OK")
@@ -85,7 +87,9 @@ Public Module Ui
                 reply = controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").Text
             End If
             Dim button = controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text = reply)
-            If button IsNot Nothing Then button.PerformClick() Else dialog.DialogResult = DialogResult.Cancel
+            ' Posted, so that a dialog the answer itself opens is answered too.
+            Dim target = dialog
+            dialog.BeginInvoke(Sub() If button IsNot Nothing Then button.PerformClick() Else target.DialogResult = DialogResult.Cancel)
         Next
     End Sub
 End Module
