@@ -89,6 +89,9 @@ echo "run.sh: ThermoBar on port $thermobar, MM7100 on $mm7100, printer on $print
 export PATH=$repo/stubs/bin:$PATH
 export URL_OPENER_LOG=${URL_OPENER_LOG:-$logs/urls.log}
 
+# --- Mono's file dialogs start in the desktop folder and refuse every file while it is missing
+mkdir -p "$HOME/Desktop"
+
 # --- report printing: a CUPS queue that prints to PDF, when no printer exists
 bash "$here/printer.sh"
 
