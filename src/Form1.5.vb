@@ -261,10 +261,11 @@ Partial Public Class Form1
         End If
 
         ' Bulk mode: one buffer may hold many records. Each is cut by commas with no field checks.
-        ' Parsing stops once 20 or fewer characters remain.
-        If StrTemp.Contains("?") = False Then    ' This means that only valid data is counted 
+        ' Only records ended by a line feed are parsed, while more than 20 characters remain; the
+        ' rest stays in StrTemp for the next chunk.
+        If Not (StrTemp.Length < 10 And StrTemp.Contains("?")) Then    ' Everything but the end marker is data
             If StrTemp.Contains(Chr(10)) Then
-                While StrTemp.Length > 20
+                While StrTemp.Length > 20 And StrTemp.Contains(Chr(10))
                     Try                 'This uses the strResult to confirm parsing was a success.
                         linecount = linecount + 1
                         LogCounter2.Text = linecount
@@ -330,11 +331,15 @@ Partial Public Class Form1
                         DataGridView2.Item(5, linecount - 1).Value = StrResult(linecount, 5)
                         DataGridView2.Item(6, linecount - 1).Value = StrResult(linecount, 6)
                     Catch ex As ArgumentOutOfRangeException
+                        ' A record that does not parse gets no row and is dropped up to its line feed.
+                        linecount = linecount - 1
+                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(Chr(10)) + 1)
                     Catch ex As IndexOutOfRangeException
+                        linecount = linecount - 1
+                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(Chr(10)) + 1)
                     End Try
                 End While
                 Str1 = ""
-                StrTemp = ""
                 TextBox4.Text = ""
             End If
         End If
@@ -347,15 +352,15 @@ Partial Public Class Form1
 
 
     Private Sub textdata2()
-        ' TextBox4 doubles as the receive buffer and is cleared only after a full bulk parse.
+        ' TextBox4 doubles as the receive buffer; after a bulk parse it keeps the unparsed rest.
         TextBox4.Text = TextBox4.Text & Str1
         StrTemp = TextBox4.Text
 
         '''''''''''''''''''''''''''''Downloading Data ''''''''''''''''''''''''''''''''''''''''''''
 
-        If StrTemp.Contains("?") = False Then    ' This means that only valid data is counted 
+        If Not (StrTemp.Length < 10 And StrTemp.Contains("?")) Then    ' Everything but the end marker is data
             If StrTemp.Contains(Chr(10)) Then
-                While StrTemp.Length > 20
+                While StrTemp.Length > 20 And StrTemp.Contains(Chr(10))
                     Try                 'This uses the strResult to confirm parsing was a success.
                         linecount = linecount + 1
                         LogCounter2.Text = linecount
@@ -417,12 +422,16 @@ Partial Public Class Form1
                         DataGridView2.Item(5, linecount - 1).Value = StrResult(linecount, 5)
                         DataGridView2.Item(6, linecount - 1).Value = StrResult(linecount, 6)
                     Catch ex As ArgumentOutOfRangeException
+                        ' A record that does not parse gets no row and is dropped up to its line feed.
+                        linecount = linecount - 1
+                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(Chr(10)) + 1)
                     Catch ex As IndexOutOfRangeException
+                        linecount = linecount - 1
+                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(Chr(10)) + 1)
                     End Try
                 End While
                 Str1 = ""
-                StrTemp = ""
-                TextBox4.Text = ""
+                TextBox4.Text = StrTemp
             End If
         End If
 
