@@ -116,7 +116,9 @@ Partial Public Class Form1
                     comma = InStr(StrTemp, ",")
                     StrResult(linecount, 2) = StrTemp.Substring(0, comma - 1) ' Time
                     StrTemp = StrTemp.Substring(comma)
-                    field = StrResult(linecount, 2)
+                    ' The checks read the fields padded with spaces, so a short field is bad data
+                    ' too instead of making Substring throw.
+                    field = StrResult(linecount, 2).PadRight(8)
                     ' The time must have ":" at positions 2 and 5, as in "12:34:56". The date
                     ' check below needs "/" at the same positions.
                     If field.Substring(2, 1) <> ":" Or field.Substring(5, 1) <> ":" Then
@@ -126,7 +128,7 @@ Partial Public Class Form1
                     comma = InStr(StrTemp, ",")
                     StrResult(linecount, 3) = StrTemp.Substring(0, comma - 1) ' Date
                     StrTemp = StrTemp.Substring(comma)
-                    field = StrResult(linecount, 3)
+                    field = StrResult(linecount, 3).PadRight(8)
                     If field.Substring(2, 1) <> "/" Or field.Substring(5, 1) <> "/" Then
                         baddata = True
                     End If
@@ -134,11 +136,10 @@ Partial Public Class Form1
                     comma = InStr(StrTemp, ",")
                     StrResult(linecount, 4) = StrTemp.Substring(0, comma - 1) ' Temperature
                     StrTemp = StrTemp.Substring(comma)
-                    field = StrResult(linecount, 4)
+                    field = StrResult(linecount, 4).PadRight(5)
                     ' Each of the first five temperature characters must be a digit or one of the
-                    ' listed signs. For example, "-12.5" and " 23.4" pass, but "1A.5" sets
-                    ' baddata. A field shorter than five characters throws
-                    ' ArgumentOutOfRangeException instead.
+                    ' listed signs. For example, "-12.5" and " 23.4" pass, but "1A.5" and "1.5"
+                    ' set baddata.
                     If Not (field.Substring(0, 1) = " " Or field.Substring(0, 1) = "0" Or field.Substring(0, 1) = "-" Or Val(field.Substring(0, 1)) > 0 And Val(field.Substring(0, 1)) < 10) _
                         Or Not (field.Substring(1, 1) = " " Or field.Substring(1, 1) = "-" Or field.Substring(1, 1) = "0" Or Val(field.Substring(1, 1)) > 0 And Val(field.Substring(1, 1)) < 10) _
                         Or Not (field.Substring(2, 1) = "0" Or field.Substring(2, 1) = " " Or field.Substring(2, 1) = "-" Or field.Substring(2, 1) = "." Or Val(field.Substring(2, 1)) > 0 And Val(field.Substring(2, 1)) < 10) _

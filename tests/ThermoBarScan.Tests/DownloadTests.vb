@@ -170,15 +170,16 @@ Public Class DownloadTests
     Public Sub BadRecordsAreAskedForTwiceAgainThenBecomeBadData()
         Dim good = "OK1,1,C,01/02/26,10:11:12,O"
         WithInstrument({good, "BADTIME,1,C,01/02/26,10-11-12,O", "BADDATE,1,C,01.02.26,10:11:12,O", "BADTEMP, 1A.5,C,01/02/26,10:11:12,O",
-                        "TOOLONG" & New String("X"c, 40) & ",1,C,01/02/26,10:11:12,O", ",1,C,1/2/26,1:2:3,O", good},
+                        "TOOLONG" & New String("X"c, 40) & ",1,C,01/02/26,10:11:12,O", ",1,C,1/2/26,1:2:3,O",
+                        "SHORTTIME0000000000,1,C,01/02/26,1:2:3,O", "SHORTDATE0000000000,1,C,1/2/26,10:11:12,O", "SHORTTEMP0000000000,x,C,01/02/26,10:11:12,O", good},
                        Sub(form, device)
                            Download(form)
-                           Assert.Equal(7, Records(form))
-                           For r = 1 To 5
+                           Assert.Equal(10, Records(form))
+                           For r = 1 To 8
                                Assert.Equal(r + 1 & "|Bad Data", String.Join("|", Row(form, r).Split("|"c).Take(2)))
                            Next
-                           Assert.Equal("7|123456|10:11:12|01/02/26|  1.0|C|OK|OK1|", Row(form, 6))
-                           Assert.Equal(10, device.Log.Count(Function(l) l = "< :3"))
+                           Assert.Equal("10|123456|10:11:12|01/02/26|  1.0|C|OK|OK1|", Row(form, 9))
+                           Assert.Equal(16, device.Log.Count(Function(l) l = "< :3"))
                            Assert.Equal(3, device.Log.Count(Function(l) l.StartsWith("> :2123456,10:11:12,01/02/26,  1.0,C,TOOLONG")))
                        End Sub)
     End Sub
