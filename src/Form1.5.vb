@@ -462,7 +462,7 @@ Partial Public Class Form1
             StrTemp = ""
             ' StrTemp is reused here to build CSV text with one StrResult row per line, in
             ' StrResult index order 0 to 6.
-            StrTemp = "Count,Serial No,Time,Date,Temperature,Temp Scale,Product Code"
+            StrTemp = "Count,Serial No,Time,Date,Temperature,Temp Scale,Product Code" + vbCrLf
             For i = 1 To linecount
                 StrTemp = StrTemp + StrResult(i, 0) + "," + StrResult(i, 1) + "," + StrResult(i, 2) + "," + StrResult(i, 3) + "," + StrResult(i, 4) + "," + StrResult(i, 5) + "," + StrResult(i, 6) + vbCrLf
             Next
