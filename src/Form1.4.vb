@@ -518,8 +518,8 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Buffers until a '?' ends the record, then splits it into fields. StrResult must be
-    ''' dimensioned with column 8 and a row for linecount. Otherwise the assignment throws, the
-    ''' empty Catch swallows it, and StrTemp keeps the partial text.
+    ''' dimensioned with column 8 and a row for linecount. A record that does not parse is dropped
+    ''' and the message box shows "Download Error" instead of "Ready".
     ''' </summary>
     Private Sub latestscan2()
         StrTemp = StrTemp + Str1
@@ -591,7 +591,9 @@ Partial Public Class Form1
             End If
 
         Catch
-
+            StrTemp = ""
+            MainMessageBox.Text = "Download Error"
+            Exit Sub
         End Try
 
         MainMessageBox.Text = "Ready"

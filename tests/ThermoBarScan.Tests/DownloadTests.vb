@@ -55,6 +55,13 @@ Public Class DownloadTests
                                 Assert.Equal({"1", "123456", "11:12:13", "02/02/26", " -5.5", "F", "XYZ9"},
                                              {0, 1, 2, 3, 4, 5, 7}.Select(Function(c) CStr(form.DataGridView2(c, 0).Value)))
                                 Assert.Equal("Ready", form.MainMessageBox.Text)
+                                ' With nothing logged the reply does not parse, and that is not shown as Ready.
+                                Ui.Answer("Yes")
+                                Ui.Click(form.clearinst)
+                                Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Ready"))
+                                Ui.Click(form.latestscan)
+                                Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Download Error"))
+                                Assert.Equal(1, Records(form))
                             End Sub)
     End Sub
 
