@@ -160,7 +160,8 @@ Partial Public Class Form1
                 Dim res As Integer
                 If Not discovbt Then
                     Dim Name As String
-                    Name = "ZENVAROBarCodeThermo"
+                    ' Starts empty, so a device whose name cannot be read is not listed.
+                    Name = ""
 
                     res = vv.GetName(e.Radio, Name)
 

@@ -57,6 +57,12 @@ Public Class ConnectionTests
                 Dim printers = {"(00:80:25:00:00:05)", "(00:80:25:00:00:06)"}
                 Assert.Equal(printers, form.LbSprinter.Items.Cast(Of String)())
                 Assert.Equal(printers, form.Lbprinter2.Items.Cast(Of String)())
+                ' Devices whose names can no longer be read (gone by the name query) are not listed.
+                form.btDiscovery.PerformClick()
+                Threading.Thread.Sleep(1000)
+                Environment.SetEnvironmentVariable("WCL_DEVICES", Nothing)
+                Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text.StartsWith("Discovery Complete")))
+                Assert.Empty(Column(form.InstDiscGrid, 0))
             Finally
                 Ui.Close(form)
             End Try
