@@ -184,7 +184,7 @@ Partial Public Class Form1
         Dim Datastring As String
 
         SaveFileDialog2.Filter = "csv files (*.csv)|*.csv"
-        SaveFileDialog2.ShowDialog() 'open save as dialog box
+        If SaveFileDialog2.ShowDialog() <> DialogResult.OK Then Exit Sub 'open save as dialog box
         If SaveFileDialog2.FileName = "" Then Exit Sub
 
         ' Nothing is written when no records are downloaded, even after a file name is chosen.
@@ -430,7 +430,7 @@ Partial Public Class Form1
 
         ' Open file     
         OpenFileDialog3.Filter = "csv Files (*.csv)|*.csv"
-        OpenFileDialog3.ShowDialog()
+        If OpenFileDialog3.ShowDialog() <> DialogResult.OK Then Exit Sub
 
 
         If OpenFileDialog3.FileName = "" Then Exit Sub
@@ -466,7 +466,7 @@ Partial Public Class Form1
 
 
         SaveFileDialog3.Filter = "csv files (*.csv)|*.csv"
-        SaveFileDialog3.ShowDialog() 'open save as dialog box
+        If SaveFileDialog3.ShowDialog() <> DialogResult.OK Then Exit Sub 'open save as dialog box
 
 
         ' This check runs after the dialog, so the dialog opens even when the grid is empty.

@@ -290,7 +290,7 @@ Partial Public Class Form1
     End Sub
     Private Sub openbarcodefile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles openbarcodefile.Click
         OpenFileDialog4.Filter = "txt Files (*.txt)|*.txt"
-        OpenFileDialog4.ShowDialog()
+        If OpenFileDialog4.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If OpenFileDialog4.FileName <> "" Then
             Try
@@ -319,7 +319,7 @@ Partial Public Class Form1
 
     Private Sub savebarcodefile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles savebarcodefile.Click
         SaveFileDialog4.Filter = "txt files (*.txt)|*.txt"
-        SaveFileDialog4.ShowDialog()
+        If SaveFileDialog4.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If SaveFileDialog4.FileName <> "" Then
 
@@ -895,7 +895,7 @@ Partial Public Class Form1
         ' alstr is cleared first so a cancelled or failed load leaves it empty.
         alstr = ""
         OpenFileDialog3.Filter = "csv Files (*.csv)|*.csv"
-        OpenFileDialog3.ShowDialog()
+        If OpenFileDialog3.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If OpenFileDialog3.FileName <> "" Then
             Try

@@ -185,7 +185,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub saveasal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles saveasal.Click
         SaveFileDialog3.Filter = "csv files (*.csv)|*.csv"
-        SaveFileDialog3.ShowDialog()
+        If SaveFileDialog3.ShowDialog() <> DialogResult.OK Then Exit Sub
         'Open File Dialog and get filename
         If SaveFileDialog3.FileName <> "" Then
 

@@ -596,7 +596,7 @@ Partial Public Class Form1
 
         Else
             SaveFileDialog3.Filter = "csv files (*.csv)|*.csv"
-            SaveFileDialog3.ShowDialog()
+            If SaveFileDialog3.ShowDialog() <> DialogResult.OK Then Exit Sub
 
             For i = 0 To InstDiscGrid.Rows.Count - 2 Step 1
 
@@ -623,7 +623,7 @@ Partial Public Class Form1
         Dim a As String
 
         OpenFileDialog3.Filter = "csv Files (*.csv)|*.csv"
-        OpenFileDialog3.ShowDialog()
+        If OpenFileDialog3.ShowDialog() <> DialogResult.OK Then Exit Sub
 
 
         If OpenFileDialog3.FileName <> "" Then

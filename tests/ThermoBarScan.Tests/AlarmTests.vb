@@ -16,6 +16,10 @@ Public Class AlarmTests
                 form.AlarmDataGridView(3, 1).Value = "80"
                 Ui.Click(form.Check)
                 Assert.Equal({"In line 2 Low alarm value is higher than high alarm value"}, Ui.Shown.Skip(2))
+                ' A save cancelled after that one leaves the file as it was.
+                Ui.Answer("Cancel")
+                Ui.Click(form.saveasal)
+                Assert.Equal(lines, File.ReadAllLines(saved).Take(2))
                 Ui.Click(form.clalm)
                 Assert.Equal(1, form.AlarmDataGridView.Rows.Count)
                 Assert.Equal("", form.alcounter10.Text)

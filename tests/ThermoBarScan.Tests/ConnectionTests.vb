@@ -136,6 +136,13 @@ Public Class ConnectionTests
                 Ui.Click(form.open1)
                 Assert.Equal({"ThermoBar", "ThermoLog"}, Column(form.InstDiscGrid, 0))
                 Assert.Equal({"(00:80:25:00:00:01)", "(00:80:25:00:00:02)"}, Column(form.InstDiscGrid, 3))
+                ' A save or an open cancelled after earlier ones neither writes nor reads the file.
+                form.InstDiscGrid(1, 0).Value = "999999"
+                Ui.Answer("Cancel", "Cancel")
+                Ui.Click(form.save1)
+                Ui.Click(form.open1)
+                Assert.Equal({"ThermoBar,,,(00:80:25:00:00:01)", "ThermoLog,,,(00:80:25:00:00:02)"}, File.ReadAllLines(csv).Take(2))
+                Assert.Equal("999999", form.InstDiscGrid(1, 0).Value)
             Finally
                 Ui.Close(form)
                 File.Delete(csv)

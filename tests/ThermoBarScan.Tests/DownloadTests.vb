@@ -102,8 +102,14 @@ Public Class DownloadTests
             File.Delete(csv)
             WithInstrument(Two, Sub(form, device)
                                     Download(form)
-                                    Ui.Answer(csv)
+                                    Ui.Answer(csv, "Cancel")
                                     Ui.Click(form.saveas)
+                                    ' A save cancelled after that one writes nothing.
+                                    File.Move(csv, csv & ".1")
+                                    Ui.Pump()   ' the harness sees the dialog closed before it opens again
+                                    Ui.Click(form.saveas)
+                                    Assert.False(File.Exists(csv))
+                                    File.Move(csv & ".1", csv)
                                 End Sub, If(kind = "ThermoBar", "ZENVAROBarCodeThermo", "ZENVAROThermoLog"), kind)
             If kind = "ThermoBar" Then
                 Assert.Equal({"Count,S/No,Time,Date,Temp,Scale,Al Code,Product ID", "1,123456,10:11:12,01/02/26, 23.4,C,H AL,ABC123",
@@ -160,6 +166,11 @@ Public Class DownloadTests
                                 form.DataGridView3(1, 1).Value = "Bacon"
                                 Ui.Click(form.loadbar)
                                 Ui.Answer(saved)
+                                Ui.Click(form.saveasbar)
+                                Assert.Equal({"ABC123,Milk", "XYZ9,Bacon"}, File.ReadAllLines(saved).Take(2))
+                                form.DataGridView3(1, 0).Value = "Cream"
+                                Ui.Answer("Cancel")
+                                Ui.Pump()
                                 Ui.Click(form.saveasbar)
                                 Assert.Equal({"ABC123,Milk", "XYZ9,Bacon"}, File.ReadAllLines(saved).Take(2))
                                 form.CheckBoxTransBarcode.Checked = True

@@ -103,6 +103,14 @@ Public Class PrintBarcodeTests
                 Ui.Pump()
                 Assert.Equal({"print AB1", "print CD2"}, Printed(printer))
 
+                ' A save or an open cancelled after earlier ones neither writes nor reads a file.
+                form.TextBoxBarCodes.Text = "ef3" & vbCrLf & vbCrLf & "gh4"
+                Ui.Answer("Cancel", "Cancel")
+                Ui.Click(form.savebarcodefile)
+                Ui.Click(form.openbarcodefile)
+                Assert.Equal({"ABCDEFGHIJKLM", "ab1", "cd2", ""}, File.ReadAllLines(saved))
+                Assert.Equal("ef3" & vbCrLf & vbCrLf & "gh4", form.TextBoxBarCodes.Text)
+
                 Ui.Click(form.clearprintbarcode)
                 Assert.Equal("", form.TextBoxBarCodes.Text)
             Finally
