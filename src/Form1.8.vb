@@ -92,6 +92,10 @@ Partial Public Class Form1
         ' Stops at 1000 records to stay within alval, or when three characters or fewer remain,
         ' such as a trailing blank line.
         Do While remaining.Length > 3 And t < 1001
+            ' A line with fewer than five commas gets the missing ones before its CR LF, so its
+            ' last fields read as empty.
+            stf = remaining.IndexOf(ControlChars.Cr)
+            If stf > 0 Then remaining = remaining.Insert(stf, New String(","c, Math.Max(0, 6 - remaining.Substring(0, stf).Split(","c).Length)))
             stf = remaining.IndexOf(",")
             str2 = ""
             alval(t, 0) = t
@@ -102,8 +106,8 @@ Partial Public Class Form1
             If stf > 0 Then alval(t, 1) = str2
             If stf > 0 Then remaining = remaining.Remove(0, stf + 1)
 
-            ' Columns 2 to 4 are read without a check, so a line with fewer than four commas makes
-            ' Substring throw.
+            ' Columns 2 to 4 are read without a check; the commas added above keep a short line
+            ' from making Substring throw.
             stf = remaining.IndexOf(",")
             str2 = ""
             str2 = remaining.Substring(0, stf)

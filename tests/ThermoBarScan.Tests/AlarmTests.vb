@@ -154,12 +154,13 @@ Public Class AlarmTests
     Public Sub OpenReadsEmptyFieldsAndStopsAtABlankLine()
         Dim form = Ui.Open()
         Try
-            Ui.Answer(TempCsv("P1,25.5,10,,,", "P2,70,60,G,hi,", "P3,50,40,,,lo", ""))
+            Ui.Answer(TempCsv("P1,25.5,10,,,", "P2,70,60,G,hi,", "P3,50,40,,,lo", "P4,30,20", ""))
             Ui.Click(form.openal)
-            Assert.Equal("3", form.alcounter10.Text)
+            Assert.Equal("4", form.alcounter10.Text)
             Assert.Equal({"P1", "25.5", "10", "", "", ""}, Row(form, 0))
             Assert.Equal({"P2", "70", "60", "G", "hi", ""}, Row(form, 1))
             Assert.Equal({"P3", "50", "40", "", "", "lo"}, Row(form, 2))
+            Assert.Equal({"P4", "30", "20", "", "", ""}, Row(form, 3))
         Finally
             Ui.Close(form)
         End Try
