@@ -48,6 +48,8 @@ Partial Public Class Form1
             alval(i, 5) = AlarmDataGridView.Item(5, i - 1).Value
             alval(i, 6) = AlarmDataGridView.Item(6, i - 1).Value
         Next
+        ' alval now holds the grid's values in degrees, not converted ones.
+        convswitch = False
     End Sub
     ''' <summary>
     ''' Rebuilds the grid and alval from alstr, one record per CR LF line: barcode, columns 2 to 4,
@@ -272,6 +274,16 @@ Partial Public Class Form1
                 value1 = alval(row, 2)
                 value2 = alval(row, 3)
             Catch ex As Exception
+                ' A limit that is not a number is a fault, unless both are empty, as in a bare
+                ' Legionella row. Either way the row is checked below as 0 and 0, not with the
+                ' previous row's values.
+                value1 = 0
+                value2 = 0
+                If alval(row, 2) & alval(row, 3) <> "" Then
+                    line1 = row
+                    MsgBox("In line " + line1 + " Invalid Format")
+                    alchkswt = True
+                End If
             End Try
             ' Column 2 is taken as the high limit and column 3 as the low one.
             If value2 > value1 Then
@@ -287,6 +299,8 @@ Partial Public Class Form1
                 value1 = alval(row, 2)
                 value2 = alval(row, 3)
             Catch ex As Exception
+                value1 = 0
+                value2 = 0
             End Try
             ' The allowed range is -50 to 999.9 degrees, which keeps converttobar's output within
             ' four characters.

@@ -135,16 +135,22 @@ Public Class AlarmTests
                 Ui.Click(form.uploadal)
                 Assert.Equal({"No alarms to check", "No alarms to upload"}, Ui.Shown)
                 Ui.Shown.Clear()
-                Ui.Answer(TempCsv("A1,30,20,,x,y", "A1,40,20,,x,y", "B1,10,20,,x,y", "C1,1000,20,,x,y", "A1,0,-60,,x,y"))
+                Ui.Answer(TempCsv("A1,30,20,,x,y", "A1,40,20,,x,y", "B1,10,20,,x,y", "C1,1000,20,,x,y", "A1,0,-60,,x,y", "D1,30,abc,,x,y", "E1,,,G,x,y"))
                 Ui.Click(form.openal)
                 Dim faults = {"Lines 1 and 2 have same barcode", "Lines 1 and 5 have same barcode", "Lines 2 and 5 have same barcode",
-                              "In line 3 Low alarm value is higher than high alarm value",
+                              "In line 3 Low alarm value is higher than high alarm value", "In line 6 Invalid Format",
                               "Error/s in line 4.  Alarm/s is/are higher than 999.9 deg C or less than -50.0 deg C",
                               "Error/s in line 5.  Alarm/s is/are higher than 999.9 deg C or less than -50.0 deg C"}
                 Assert.Equal(faults, Ui.Shown.Skip(1))
                 Ui.Shown.Clear()
                 Ui.Click(form.uploadal)
                 Assert.Equal(faults.Concat({" Fix errors before attempting to upload alarms"}), Ui.Shown)
+                ' A limit that is not a number is a fault of its own, so such a list is not uploaded.
+                Ui.Shown.Clear()
+                Ui.Answer(TempCsv("A1,30,abc,,x,y"))
+                Ui.Click(form.openal)
+                Ui.Click(form.uploadal)
+                Assert.Equal({"In line 1 Invalid Format", "In line 1 Invalid Format", " Fix errors before attempting to upload alarms"}, Ui.Shown.Skip(1))
                 Ui.Pump()
                 Assert.Empty(Sent(thermoBar))
             End Sub)
@@ -182,6 +188,23 @@ Public Class AlarmTests
                 Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Ready" AndAlso form.alcounter11.Text = "1"))
                 Assert.Equal({":65", ":61N1", ":52", ":65", ":61N1", ":630300,0200"}, Sent(thermoBar))
             End Sub, "--alarms", TempCsv(Enumerable.Range(1, 300).Select(Function(n) "F" & n & ",0300,0200").ToArray()))
+    End Sub
+
+    <Fact>
+    Public Sub UploadLeftUnansweredAtTheLimitSendsTenthsAgainAfterAClear()
+        Rig.WithInstrument(
+            Sub(form, thermoBar)
+                Ui.Answer(TempCsv("N1,30,20,,a,b", "N2,40,30,,a,b"), "No")
+                Ui.Click(form.openal)
+                Ui.Click(form.uploadal)
+                Assert.True(Ui.WaitFor(Function() thermoBar.Log.Contains("alarm list full (300)")))
+                Ui.Answer("Yes", "No")
+                Ui.Click(form.clearalarms3)
+                Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Ready"))
+                Ui.Click(form.uploadal)
+                Assert.True(Ui.WaitFor(Function() form.MainMessageBox.Text = "Ready" AndAlso form.alcounter11.Text = "2"))
+                Assert.Equal({":65", ":61N1", ":630300,0200", ":62N2", ":52", ":65", ":61N1", ":630300,0200", ":62N2", ":630400,0300"}, Sent(thermoBar))
+            End Sub, "--alarms", TempCsv(Enumerable.Range(1, 299).Select(Function(n) "F" & n & ",0300,0200").ToArray()))
     End Sub
 
     <Fact>
