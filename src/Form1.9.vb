@@ -286,7 +286,9 @@ Partial Public Class Form1
                         Str8 = b
                     End If
                 Catch ex As Exception
-
+                    ' A high value or a low value that is not a number is not sent.
+                    MsgBox("Invalid Format")
+                    Exit Sub
                 End Try
 1500:
                 str2 = Str7

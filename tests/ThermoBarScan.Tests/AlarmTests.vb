@@ -81,7 +81,9 @@ Public Class AlarmTests
                 Ui.Click(form.uloadm)
                 form.hmaster.Text = "1000"
                 Ui.Click(form.uloadm)
-                Assert.Equal({"Low alarm value is higher than high alarm value", "Alarm/s is/are higher than 999.9 deg C or less than -50.0 deg C"}, Ui.Shown)
+                form.hmaster.Text = "60" : form.lmaster.Text = ""
+                Ui.Click(form.uloadm)
+                Assert.Equal({"Low alarm value is higher than high alarm value", "Alarm/s is/are higher than 999.9 deg C or less than -50.0 deg C", "Invalid Format"}, Ui.Shown)
                 form.hmaster.Text = "60" : form.lmaster.Text = "-5" : form.mahmess.Text = "gh" : form.malmess.Text = "gl"
                 Ui.Click(form.uloadm)
                 Assert.True(Ui.WaitFor(Function() Rig.Said(mm, ":69gl")))
