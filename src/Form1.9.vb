@@ -104,7 +104,8 @@ Partial Public Class Form1
                 alval(linecount, 2) = StrTemp.Substring(0, a - 1)
 
                 ' A leading "G" marks a Legionella alarm in column 4. A bare "G" carries no
-                ' temperatures, so the conversion is skipped and both values are left blank.
+                ' temperatures, so the conversion is skipped and both values are left blank. Its
+                ' empty low field is stepped over as below, so a points past it at 500 too.
                 If alval(linecount, 2).Substring(0, 1) = "G" Then
                     alval(linecount, 4) = "G"
                     alval(linecount, 2) = alval(linecount, 2).Substring(1)
@@ -112,6 +113,8 @@ Partial Public Class Form1
 
                     If alval(linecount, 2) = "" Then
                         alval(linecount, 3) = ""
+                        StrTemp = StrTemp.Substring(a)
+                        a = InStr(StrTemp, ",")
                         GoTo 500
                     End If
 
@@ -396,11 +399,17 @@ Partial Public Class Form1
 
                 c = StrTemp.Substring(0, b - 1)
 
-                ' "G" marks a global Legionella alarm. A bare "G" clears both temperature boxes.
+                ' "G" marks a global Legionella alarm, and g is cleared for any other. A bare "G"
+                ' clears both temperature boxes, after b is moved past its empty low field.
+                g.Text = ""
                 If c.Substring(0, 1) = "G" Then
                     g.Text = "G"
                     c = c.Substring(1)
-                    If c = "" Then GoTo 1001
+                    If c = "" Then
+                        StrTemp = StrTemp.Substring(b)
+                        b = InStr(StrTemp, ",")
+                        GoTo 1001
+                    End If
 
                 End If
                 StrTemp = StrTemp.Substring(b)
@@ -471,12 +480,19 @@ Partial Public Class Form1
 
                     b = StrTemp.Substring(0, a - 1)
 
+                    ' As in mdownload2: g follows the reply, and a bare "G" has its empty low field
+                    ' stepped over.
+                    g.Text = ""
                     If b.Substring(0, 1) = "G" Then
                         g.Text = "G"
                         Glval = True
 
                         b = b.Substring(1)
-                        If b = "" Then GoTo 1001
+                        If b = "" Then
+                            StrTemp = StrTemp.Substring(a)
+                            a = InStr(StrTemp, ",")
+                            GoTo 1001
+                        End If
                     End If
 
                     StrTemp = StrTemp.Substring(a)

@@ -21,12 +21,6 @@ Friend Class Alarm
     Public HighMessage As String = ""
     Public LowMessage As String = ""
 
-    Public ReadOnly Property Bare As Boolean
-        Get
-            Return Legionella AndAlso High = "" AndAlso Low = ""
-        End Get
-    End Property
-
     ''' <summary>Reads "[G]high,low" as sent after :63 or :64; Nothing when there is no comma.</summary>
     Public Shared Function Parse(limits As String) As Alarm
         Dim a As New Alarm()
@@ -41,9 +35,8 @@ Friend Class Alarm
         Return a
     End Function
 
-    ''' <summary>"[G]high,low" or a bare "G", as the alarm lines and :73 carry them.</summary>
+    ''' <summary>"[G]high,low" as the alarm lines and :73 carry them; a bare legionella one is "G,".</summary>
     Public Function Limits() As String
-        If Bare Then Return "G"
         Return If(Legionella, "G", "") & High & "," & Low
     End Function
 End Class
@@ -157,7 +150,7 @@ Friend Class Instrument
             vbCrLf & (index + 1).ToString(CultureInfo.InvariantCulture) & "," & s.AlarmCode & terminator
     End Function
 
-    ''' <summary>barcode CR LF #n,[G]high,low,0,hmsg,lmsg; (a bare legionella one: #n,G,0,hmsg,lmsg;)</summary>
+    ''' <summary>barcode CR LF #n,[G]high,low,0,hmsg,lmsg; (a bare legionella one: #n,G,,0,hmsg,lmsg;)</summary>
     Private Function AlarmLine(index As Integer) As String
         Dim a As Alarm = alarms(index)
         Return a.Barcode & vbCrLf & "#" & (index + 1).ToString(CultureInfo.InvariantCulture) & "," & a.Limits() & ",0," &

@@ -87,10 +87,10 @@ Public Class AlarmTests
                 form.hmaster.Text = "60" : form.lmaster.Text = "-5" : form.mahmess.Text = "gh" : form.malmess.Text = "gl"
                 Ui.Click(form.uloadm)
                 Assert.True(Ui.WaitFor(Function() Rig.Said(mm, ":69gl")))
-                form.hmaster.Text = "" : form.lmaster.Text = "" : form.mahmess.Text = "" : form.malmess.Text = ""
+                form.hmaster.Text = "" : form.lmaster.Text = "" : form.mahmess.Text = "" : form.malmess.Text = "" : form.g.Text = "G"
                 Ui.Click(form.dloadm)
                 Assert.True(Ui.WaitFor(Function() form.malmess.Text = "gl"))
-                Assert.Equal({"60", "-5", "gh"}, {form.hmaster.Text, form.lmaster.Text, form.mahmess.Text})
+                Assert.Equal({"60", "-5", "gh", ""}, {form.hmaster.Text, form.lmaster.Text, form.mahmess.Text, form.g.Text})
                 Ui.Click(form.Switchtoindivalarms)
                 Assert.True(form.AlarmDataGridView.Visible AndAlso Not form.hmaster.Visible AndAlso Not form.dloadm.Visible)
                 Ui.Click(form.downloadal)
@@ -218,9 +218,16 @@ Public Class AlarmTests
                 Ui.Click(form.uplegal)
                 Assert.True(Ui.WaitFor(Function() Rig.Said(mm, ":69gl")))
                 Ui.Click(form.Switchtoindivalarms)
+                form.mahmess.Text = "" : form.malmess.Text = ""
                 Ui.Click(form.downloadal)
                 Assert.True(Ui.WaitFor(Function() form.alcounter11.Text = "2" AndAlso form.MainMessageBox.Text = "Ready"))
                 Assert.Equal({"Global Legionella Alarm set"}, Ui.Shown)
+                Assert.Equal({"G", "gh", "gl"}, {form.g.Text, form.mahmess.Text, form.malmess.Text})
+                form.mahmess.Text = "" : form.malmess.Text = ""
+                Ui.Click(form.GlobalAlarms)
+                Ui.Click(form.dloadm)
+                Assert.True(Ui.WaitFor(Function() form.malmess.Text <> ""))
+                Assert.Equal({"gh", "gl"}, {form.mahmess.Text, form.malmess.Text})
                 Assert.Equal({"L1", "", "", "G", "lh", "ll"}, Row(form, 0))
                 Assert.Equal({"L2", "60", "50", "G", "", ""}, Row(form, 1))
                 Assert.Equal({":64G,", ":68gh", ":69gl"}, Sent(mm).Take(3))
