@@ -192,6 +192,9 @@ Partial Public Class Form1
                 End If
 
             Catch ex As Exception
+                ' A line that failed before its grid row was added is not counted, so the rows
+                ' after it stay in line.
+                If AlarmDataGridView.Rows.Count - 1 < linecount Then linecount = linecount - 1
             End Try
 
             ' The next line is requested even when parsing threw. This continues until the
