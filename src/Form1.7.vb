@@ -225,13 +225,12 @@ Partial Public Class Form1
         Dim strstore As String
         Dim iqr As Short
 
-        strstore = TextBoxBarCodes.Text
+        ' CR LF is added, so a last line typed without one is printed too.
+        strstore = TextBoxBarCodes.Text & vbCrLf
         iqr = strstore.IndexOf(Chr(13))
 
-        ' iqr is computed before the loop, so text with no carriage return prints nothing. The
-        ' loop also stops at the first empty line, whose CR sits at index 0, and a last line
-        ' without a trailing CR is never printed.
-        Do Until strstore = "" Or conn = False Or iqr <= 0
+        ' An empty line, whose CR sits at index 0, is passed over without printing.
+        Do Until strstore = "" Or conn = False Or iqr < 0
 
             iqr = strstore.IndexOf(Chr(13))
             Dim code11 As String = ""
@@ -241,7 +240,7 @@ Partial Public Class Form1
 
             ' Codes of 13 or more characters are skipped without a message, in line with the
             ' 12-character limit in printbarcode.
-            If code11.Length < 13 Then
+            If code11 <> "" And code11.Length < 13 Then
                 TextBoxBarCodeTxt.Text = code11
                 TextBoxBarCodeTxt.Text = TextBoxBarCodeTxt.Text.ToUpper()
                 TextBoxBarCodeTxt.Refresh()
@@ -254,6 +253,7 @@ Partial Public Class Form1
                 strstore = strstore.Remove(0, iqr + 2)
                 delay5sec()
             End If
+            If iqr = 0 Then strstore = strstore.Remove(0, 2)
 
         Loop
     End Sub

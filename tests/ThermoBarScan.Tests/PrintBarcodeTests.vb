@@ -110,6 +110,11 @@ Public Class PrintBarcodeTests
                 Ui.Click(form.openbarcodefile)
                 Assert.Equal({"ABCDEFGHIJKLM", "ab1", "cd2", ""}, File.ReadAllLines(saved))
                 Assert.Equal("ef3" & vbCrLf & vbCrLf & "gh4", form.TextBoxBarCodes.Text)
+                ' An empty line is passed over and a last line without a line end is printed.
+                Ui.Click(form.printbarcodelist)
+                Assert.True(Ui.WaitFor(Function() Printed(printer).Length = 4))
+                Ui.Pump()
+                Assert.Equal({"print AB1", "print CD2", "print EF3", "print GH4"}, Printed(printer))
 
                 Ui.Click(form.clearprintbarcode)
                 Assert.Equal("", form.TextBoxBarCodes.Text)
