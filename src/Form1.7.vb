@@ -10,6 +10,8 @@ Partial Public Class Form1
         Dim sentcode As String
 
         p1 = LbSprinter.SelectedIndex
+        ' Clearing the list while a printer is chosen leaves no selection (-1).
+        If p1 < 0 Then Exit Sub
         sentcode = LbSprinter.Items(p1).ToString
 
         ' Takes the two-character groups at 1-based positions 2, 5, 8, 11, 14 and 17, dropping the
