@@ -175,15 +175,22 @@ Partial Public Class Form1
             Next
         Next
 
-        xlWorkSheet.SaveAs("C:\thermobarexcel.xlsx")
-        xlWorkBook.Close()
-        xlApp.Quit()
+        Try
+            xlWorkSheet.SaveAs("C:\thermobarexcel.xlsx")
+        Catch ex As Exception
+            MsgBox("Cannot save file")
+            ' Finally still runs after this Exit Sub, so Excel is closed and released either way.
+            Exit Sub
+        Finally
+            xlWorkBook.Close()
+            xlApp.Quit()
 
-        ' Release runs only after Close and Quit, so the references are dropped after Excel
-        ' has been told to shut down.
-        releaseObject(xlApp)
-        releaseObject(xlWorkBook)
-        releaseObject(xlWorkSheet)
+            ' Release runs only after Close and Quit, so the references are dropped after Excel
+            ' has been told to shut down.
+            releaseObject(xlApp)
+            releaseObject(xlWorkBook)
+            releaseObject(xlWorkSheet)
+        End Try
 
         ' This path must match the one given to SaveAs above.
         MsgBox("You can find the file C:\thermobarexcel.xlsx")

@@ -18,6 +18,16 @@ Public Class ExcelTests
                     Assert.Equal("OK", sheet.Cell(3, 7).GetString())
                     Assert.True(sheet.Cell(4, 1).IsEmpty())
                 End Using
+                ' A workbook that cannot be saved there is reported, not announced as saved.
+                File.Delete("C:\thermobarexcel.xlsx")
+                Directory.CreateDirectory("C:\thermobarexcel.xlsx")
+                Ui.Shown.Clear()
+                Try
+                    Ui.Click(form.Excel)
+                Finally
+                    Directory.Delete("C:\thermobarexcel.xlsx")
+                End Try
+                Assert.Equal({"Cannot save file"}, Ui.Shown)
             End Sub, "--scans", scans)
         File.Delete(scans)
     End Sub
