@@ -363,6 +363,7 @@ Partial Public Class Form1
             Try
                 pdoc.Print()
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
 
@@ -502,9 +503,9 @@ Partial Public Class Form1
             DataGridView3.Rows.Clear()
 
 
-            ' Parsing stops once five or fewer characters remain. A final entry such as "1,a" plus
-            ' its CR LF is only 5 characters long and is not loaded.
-            Do While parsedata.Length > 5
+            ' Parsing stops once four or fewer characters remain, such as the blank line at the
+            ' end of a saved table. A final entry such as "1,a" plus its CR LF is still loaded.
+            Do While parsedata.Length > 4
 
                 DataGridView3.Rows.Add()
 

@@ -92,7 +92,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub LinkLabel6_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        LinkLabel5.LinkVisited = True
+        CType(sender, LinkLabel).LinkVisited = True
         System.Diagnostics.Process.Start("http://www.probemaker.example/by-products/handheld-probes/thermocouple-probes.html")
     End Sub
 
