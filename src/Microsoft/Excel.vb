@@ -1,10 +1,14 @@
 ' Stand-in for the Excel automation classes that ExportToExcel calls. These machines have no
 ' Office, so the workbook is written as a real .xlsx file by ClosedXML.
 Namespace Microsoft
-    Partial Friend Class Office
-        Partial Friend Class Interop
-            Partial Friend Class Excel
-                Partial Friend Class Application
+    ''' <summary>
+    ''' These nested Friend classes sit inside ThermoBarScancombined, so the names starting with
+    ''' Microsoft.Office.Interop.Excel in ExportToExcel resolve to them first.
+    ''' </summary>
+    Friend Class Office
+        Friend Class Interop
+            Friend Class Excel
+                Friend Class Application
                     ''' <summary>
                     ''' Excel's Workbooks collection; its Add is the only member called.
                     ''' </summary>
@@ -25,7 +29,15 @@ Namespace Microsoft
                     End Sub
                 End Class
 
-                Partial Friend Class Workbook
+                ''' <summary>
+                ''' ApplicationClass inherits Application, so the object created with New
+                ''' ApplicationClass fits the Application variable.
+                ''' </summary>
+                Friend Class ApplicationClass
+                    Inherits Application
+                End Class
+
+                Friend Class Workbook
                     Public Book As ClosedXML.Excel.XLWorkbook
 
                     Public Function Sheets(ByVal name As String) As Worksheet
@@ -37,7 +49,7 @@ Namespace Microsoft
                     End Sub
                 End Class
 
-                Partial Friend Class Worksheet
+                Friend Class Worksheet
                     Public Sheet As ClosedXML.Excel.IXLWorksheet
 
                     Public WriteOnly Property Cells(ByVal row As Integer, ByVal column As Integer) As Object

@@ -9,35 +9,6 @@ Imports wclCommunication
 Imports wclSearching
 Imports wclBrowsing
 
-Namespace Microsoft
-    ''' <summary>
-    ''' These nested Friend classes sit inside ThermoBarScancombined, so the names starting with
-    ''' Microsoft.Office.Interop.Excel in ExportToExcel resolve to them first.
-    ''' </summary>
-    Friend Class Office
-        Friend Class Interop
-            Friend Class Excel
-                Partial Friend Class Application
-                End Class
-
-                ''' <summary>
-                ''' ApplicationClass inherits Application, so the object created with New
-                ''' ApplicationClass fits the Application variable.
-                ''' </summary>
-                Friend Class ApplicationClass
-                    Inherits Application
-                End Class
-
-                Partial Friend Class Workbook
-                End Class
-
-                Partial Friend Class Worksheet
-                End Class
-            End Class
-        End Class
-    End Class
-End Namespace
-
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
