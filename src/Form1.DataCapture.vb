@@ -690,14 +690,14 @@ Partial Public Class Form1
         disconnect()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadTimeDate.Click
+    Private Sub ReadTimeDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadTimeDate.Click
         Timedate.Text = ""
         str = ":D"
         send1()
         recdat = 2
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadTCtype.Click
+    Private Sub ReadTCtype_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReadTCtype.Click
         str = ":A"
         send1()
         recdat = 3
@@ -729,7 +729,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTimeDate.Click
+    Private Sub SetTimeDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTimeDate.Click
         Dim tod As String
         Dim dat As String
         Dim datetime As String

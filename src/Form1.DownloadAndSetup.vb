@@ -5,7 +5,7 @@ Imports wcl
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetSensorType.SelectedIndexChanged
+    Private Sub SetSensorType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetSensorType.SelectedIndexChanged
 
         StrTemp = ""
 
@@ -74,7 +74,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTCType.SelectedIndexChanged
+    Private Sub SetTCType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTCType.SelectedIndexChanged
 
         Select Case CStr(SetTCType.SelectedIndex)
             Case 0
@@ -170,7 +170,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub clr_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles clrData.Click
+    Private Sub clrData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles clrData.Click
 
         Logcounter.Text = ""
         LogCounter2.Text = ""
@@ -595,7 +595,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxTransBarcode.CheckedChanged
+    Private Sub CheckBoxTransBarcode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxTransBarcode.CheckedChanged
 
         ' Translation can only be switched on once a barcode table is loaded. Unchecking the box
         ' here raises this handler again, but with Checked False it does nothing.
@@ -725,7 +725,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TabPage1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Discovery.Click
+    Private Sub Discovery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Discovery.Click
 
     End Sub
 

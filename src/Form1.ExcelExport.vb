@@ -96,17 +96,11 @@ Partial Public Class Form1
 
     End Sub
 
-    ''' <summary>
-    ''' This handles Click, not TextChanged, so a click on the field shows the message.
-    ''' </summary>
-    Private Sub Nametxt_TextChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles Nametxt.Click
+    Private Sub Nametxt_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Nametxt.Click
         MsgBox("Please Use Setup To Change Name")
     End Sub
 
-    ''' <summary>
-    ''' This also handles Click, so the serial number field only shows this message.
-    ''' </summary>
-    Private Sub Serialnotxt_TextChanged(ByVal sender As System.Object, ByVal e As EventArgs) Handles Serialnotxt.Click
+    Private Sub Serialnotxt_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Serialnotxt.Click
         MsgBox("Serial Number Cannot be Changed")
     End Sub
 

@@ -553,7 +553,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub delmaster_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles delGlobal.Click
+    Private Sub delGlobal_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles delGlobal.Click
         str = Chr(&H3A) + Chr(&H35) + Chr(&H33)
         send1()
     End Sub
@@ -575,7 +575,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DataGridView4_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles InstDiscGrid.CellContentClick
+    Private Sub InstDiscGrid_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles InstDiscGrid.CellContentClick
 
         Me.Cursor = Windows.Forms.Cursors.WaitCursor
 
@@ -753,11 +753,11 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Label18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles avaiablebluetooth.Click
+    Private Sub avaiablebluetooth_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles avaiablebluetooth.Click
 
     End Sub
 
-    Private Sub MessageBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MainMessageBox.TextChanged
+    Private Sub MainMessageBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MainMessageBox.TextChanged
 
     End Sub
 
@@ -803,7 +803,7 @@ Partial Public Class Form1
         PRTLEGALARM.Show()
 
     End Sub
-    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles AlarmDataGridView.CellContentClick
+    Private Sub AlarmDataGridView_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles AlarmDataGridView.CellContentClick
 
     End Sub
 

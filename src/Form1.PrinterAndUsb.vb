@@ -361,7 +361,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearAllMem.Click
+    Private Sub ClearAllMem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearAllMem.Click
 
         Dim ates5 As MsgBoxResult
 
@@ -423,13 +423,13 @@ Partial Public Class Form1
         disconnect()
     End Sub
 
-    Private Sub TextBox19_TextChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VersionTxtBox.TextChanged
+    Private Sub VersionTxtBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VersionTxtBox.TextChanged
     End Sub
 
-    Private Sub TabPage5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectBlue.Click
+    Private Sub SelectBlue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectBlue.Click
     End Sub
 
-    Private Sub Label19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rad.Click
+    Private Sub Rad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rad.Click
     End Sub
 
     Private Sub txtData_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -437,10 +437,10 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub TextBox11_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxAutoSw.TextChanged
+    Private Sub TextBoxAutoSw_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBoxAutoSw.TextChanged
     End Sub
 
-    Private Sub Button6_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles clearSetup.Click
+    Private Sub clearSetup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles clearSetup.Click
         Timedate.Text = ""
         tctype.Text = ""
         scale1.Text = ""
@@ -712,7 +712,7 @@ Partial Public Class Form1
 
 
     End Sub
-    Private Sub alarm2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles prtalm.Click
+    Private Sub prtalm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles prtalm.Click
         Dim highthis As Double
         Dim highthiss, lowthiss As String
         Dim lowthis As Double
