@@ -398,32 +398,29 @@ Partial Public Class Form1
             If Not (Str2.Substring(9, 2) = datec.Substring(3, 2)) Then
                 resetcounter = True 'Day
             End If
-            ' The "instrum" variables are filled from the PC clock (TimeString) and the "pc"
-            ' variables from the instrument reply in Str2. The difference is taken as an absolute
-            ' value, so which side is which does not change the result.
-            Dim hourinstrum As String
-            hourinstrum = timec.Substring(0, 2)
-            Dim minutesinstrum As String
-            minutesinstrum = timec.Substring(3, 2)
             Dim hourpc As String
-            hourpc = Str2.Substring(0, 2)
+            hourpc = timec.Substring(0, 2)
             Dim minutespc As String
-            minutespc = Str2.Substring(3, 2)
+            minutespc = timec.Substring(3, 2)
+            Dim hourinstrum As String
+            hourinstrum = Str2.Substring(0, 2)
+            Dim minutesinstrum As String
+            minutesinstrum = Str2.Substring(3, 2)
 
             ' Both times become minutes since midnight, e.g. 14:30 gives 14*60+30 = 870.
             Dim finalhour As Integer
             finalhour = 0
-            If Not hourpc = "00" Then
-                finalhour = Convert.ToInt32(hourpc) * 60
+            If Not hourinstrum = "00" Then
+                finalhour = Convert.ToInt32(hourinstrum) * 60
             End If
-            finalhour = finalhour + Convert.ToInt32(minutespc)
+            finalhour = finalhour + Convert.ToInt32(minutesinstrum)
 
             Dim finalhour2 As Integer
             finalhour2 = 0
-            If Not hourinstrum = "00" Then
-                finalhour2 = Convert.ToInt32(hourinstrum) * 60
+            If Not hourpc = "00" Then
+                finalhour2 = Convert.ToInt32(hourpc) * 60
             End If
-            finalhour2 = finalhour2 + Convert.ToInt32(minutesinstrum)
+            finalhour2 = finalhour2 + Convert.ToInt32(minutespc)
             Dim subtr As Integer
             ' There is no wrap at midnight. 23:58 (1438) against 00:01 (1) gives 1437 and counts
             ' as more than 5 minutes apart.

@@ -253,7 +253,7 @@ Partial Public Class Form1
                 ' Removes the code plus two characters, so each line must end in CR LF, which is
                 ' how openbarcodefile writes them.
                 strstore = strstore.Remove(0, iqr + 2)
-                delay5sec()
+                delay2sec()
             End If
             If iqr = 0 Then strstore = strstore.Remove(0, 2)
 
@@ -282,7 +282,7 @@ Partial Public Class Form1
     ''' Busy-waits until more than 2000 ms of tick count have passed, blocking the UI thread
     ''' meanwhile.
     ''' </summary>
-    Private Sub delay5sec()
+    Private Sub delay2sec()
         Dim startt2 As Integer
         startt2 = My.Computer.Clock.TickCount
 
@@ -302,11 +302,11 @@ Partial Public Class Form1
 
                 Do While Not EOF(1)
 
-                    Dim monitt As String
-                    monitt = LineInput(1)
+                    Dim line As String
+                    line = LineInput(1)
                     ' Appends to whatever list is already shown, and ends every line with CR LF so
                     ' printbarcodelist can split the codes.
-                    TextBoxBarCodes.Text = TextBoxBarCodes.Text + monitt + vbCrLf
+                    TextBoxBarCodes.Text = TextBoxBarCodes.Text + line + vbCrLf
 
                 Loop
             Catch ex As Exception
@@ -363,12 +363,12 @@ Partial Public Class Form1
 
     Private Sub ClearAllMem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearAllMem.Click
 
-        Dim ates5 As MsgBoxResult
+        Dim response As MsgBoxResult
 
-        ates5 = MsgBox("Do you want to clear memory ?", MsgBoxStyle.YesNo)
+        response = MsgBox("Do you want to clear memory ?", MsgBoxStyle.YesNo)
 
         ' Nothing is sent unless the user answers Yes.
-        If ates5 = MsgBoxResult.Yes Then
+        If response = MsgBoxResult.Yes Then
             MainMessageBox.Text = "Clearing Memory -- Please Wait"
             str = ":1"
             send1()
@@ -675,11 +675,11 @@ Partial Public Class Form1
     End Sub
 
     Private Sub clearalarms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim ates6 As MsgBoxResult
+        Dim response As MsgBoxResult
 
-        ates6 = MsgBox("Do you want to clear alarm memory?", MsgBoxStyle.YesNo)
+        response = MsgBox("Do you want to clear alarm memory?", MsgBoxStyle.YesNo)
 
-        If ates6 = MsgBoxResult.Yes Then
+        If response = MsgBoxResult.Yes Then
             str = ":52"
             send1()
             MainMessageBox.Text = "Clearing Alarms- Please wait"
@@ -905,9 +905,9 @@ Partial Public Class Form1
 
                 Do While Not EOF(1)
 
-                    Dim monitt As String
-                    monitt = LineInput(1)
-                    alstr = alstr + monitt + vbCrLf
+                    Dim line As String
+                    line = LineInput(1)
+                    alstr = alstr + line + vbCrLf
 
                 Loop
             Catch ex As Exception
