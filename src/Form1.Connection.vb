@@ -454,7 +454,7 @@ Partial Public Class Form1
     Private Sub correcttime2()
         Dim response As MsgBoxResult
         response = MsgBox("Time/Date incorrect. Do you want to set it?", MsgBoxStyle.YesNo)
-        If response = 6 Then ' MsgBoxResult.Yes
+        If response = MsgBoxResult.Yes Then
             Dim gettime As String
             gettime = TimeString
             Dim gettime2 As String

@@ -109,7 +109,7 @@ Partial Public Class Form1
                     comma = InStr(StrTemp, ",")
 
                     StrResult(linecount, 1) = StrTemp.Substring(0, comma - 1)
-                    If StrTemp.Substring(0, 1) = Chr(10) Then
+                    If StrTemp.Substring(0, 1) = ControlChars.Lf Then
                         StrResult(linecount, 1) = StrTemp.Substring(1, comma - 2)
                     End If
                     StrTemp = StrTemp.Substring(comma)
@@ -193,10 +193,10 @@ Partial Public Class Form1
                         comma = 2
                     End If
                     StrResult(linecount, 5) = StrTemp.Substring(0, comma - 1)
-                    StrResult(linecount, 5) = StrResult(linecount, 5).Replace(Chr(13) & Chr(10), "")
+                    StrResult(linecount, 5) = StrResult(linecount, 5).Replace(vbCrLf, "")
                     StrTemp = StrTemp.Substring(comma)
 
-                    comma = InStr(StrTemp, Chr(13))
+                    comma = InStr(StrTemp, ControlChars.Cr)
                     If comma = 0 Then
                     Else
                         StrResult(linecount, 6) = StrTemp.Substring(0, comma - 1) ' This is the serial number
@@ -265,8 +265,8 @@ Partial Public Class Form1
         ' Only records ended by a line feed are parsed, while more than 20 characters remain; the
         ' rest stays in StrTemp for the next chunk.
         If Not (StrTemp.Length < 10 And StrTemp.Contains("?")) Then    ' Everything but the end marker is data
-            If StrTemp.Contains(Chr(10)) Then
-                While StrTemp.Length > 20 And StrTemp.Contains(Chr(10))
+            If StrTemp.Contains(ControlChars.Lf) Then
+                While StrTemp.Length > 20 And StrTemp.Contains(ControlChars.Lf)
                     Try                 'This uses the strResult to confirm parsing was a success.
                         linecount = linecount + 1
                         LogCounter2.Text = linecount
@@ -278,7 +278,7 @@ Partial Public Class Form1
                         StrResult(linecount, 1) = StrTemp.Substring(0, comma - 1)
                         ' A leading LF left from the previous record is skipped, so the serial
                         ' starts one character later and is one character shorter.
-                        If StrTemp.Substring(0, 1) = Chr(10) Then
+                        If StrTemp.Substring(0, 1) = ControlChars.Lf Then
                             StrResult(linecount, 1) = StrTemp.Substring(1, comma - 2)
                         End If
                         StrTemp = StrTemp.Substring(comma)
@@ -303,22 +303,22 @@ Partial Public Class Form1
                             comma = 2
                         End If
                         StrResult(linecount, 5) = StrTemp.Substring(0, comma - 1)
-                        StrResult(linecount, 5) = StrResult(linecount, 5).Replace(Chr(13) & Chr(10), "")
+                        StrResult(linecount, 5) = StrResult(linecount, 5).Replace(vbCrLf, "")
                         StrTemp = StrTemp.Substring(comma)
                         ' Non-ThermoLog records end at LF. ThermoLog over Bluetooth leaves field 6
                         ' unset.
                         If type <> "ThermoLog" Then
-                            comma = InStr(StrTemp, Chr(10))
+                            comma = InStr(StrTemp, ControlChars.Lf)
                             StrResult(linecount, 6) = StrTemp.Substring(0, comma - 1)
 
-                            If StrTemp.Substring(0, 1) = Chr(10) Then
+                            If StrTemp.Substring(0, 1) = ControlChars.Lf Then
                                 StrTemp = StrTemp.Substring(comma + 1)
                             Else
                                 StrTemp = StrTemp.Substring(comma)
                             End If
                         Else
                             If usb.Checked = True Then
-                                comma = InStr(StrTemp, Chr(13))
+                                comma = InStr(StrTemp, ControlChars.Cr)
                                 StrResult(linecount, 6) = StrTemp.Substring(0, comma - 1)
                             End If
                         End If
@@ -334,10 +334,10 @@ Partial Public Class Form1
                     Catch ex As ArgumentOutOfRangeException
                         ' A record that does not parse gets no row and is dropped up to its line feed.
                         linecount = linecount - 1
-                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(Chr(10)) + 1)
+                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(ControlChars.Lf) + 1)
                     Catch ex As IndexOutOfRangeException
                         linecount = linecount - 1
-                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(Chr(10)) + 1)
+                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(ControlChars.Lf) + 1)
                     End Try
                 End While
                 Str1 = ""
@@ -360,8 +360,8 @@ Partial Public Class Form1
         '''''''''''''''''''''''''''''Downloading Data ''''''''''''''''''''''''''''''''''''''''''''
 
         If Not (StrTemp.Length < 10 And StrTemp.Contains("?")) Then    ' Everything but the end marker is data
-            If StrTemp.Contains(Chr(10)) Then
-                While StrTemp.Length > 20 And StrTemp.Contains(Chr(10))
+            If StrTemp.Contains(ControlChars.Lf) Then
+                While StrTemp.Length > 20 And StrTemp.Contains(ControlChars.Lf)
                     Try                 'This uses the strResult to confirm parsing was a success.
                         linecount = linecount + 1
                         LogCounter2.Text = linecount
@@ -371,7 +371,7 @@ Partial Public Class Form1
                         comma = InStr(StrTemp, ",")
 
                         StrResult(linecount, 1) = StrTemp.Substring(0, comma - 1)
-                        If StrTemp.Substring(0, 1) = Chr(10) Then
+                        If StrTemp.Substring(0, 1) = ControlChars.Lf Then
                             StrResult(linecount, 1) = StrTemp.Substring(1, comma - 2)
                         End If
                         StrTemp = StrTemp.Substring(comma)
@@ -396,20 +396,20 @@ Partial Public Class Form1
                             comma = 2
                         End If
                         StrResult(linecount, 5) = StrTemp.Substring(0, comma - 1)
-                        StrResult(linecount, 5) = StrResult(linecount, 5).Replace(Chr(13) & Chr(10), "")
+                        StrResult(linecount, 5) = StrResult(linecount, 5).Replace(vbCrLf, "")
                         StrTemp = StrTemp.Substring(comma)
                         If type <> "ThermoLog" Then
-                            comma = InStr(StrTemp, Chr(10))
+                            comma = InStr(StrTemp, ControlChars.Lf)
                             StrResult(linecount, 6) = StrTemp.Substring(0, comma - 1)
 
-                            If StrTemp.Substring(0, 1) = Chr(10) Then
+                            If StrTemp.Substring(0, 1) = ControlChars.Lf Then
                                 StrTemp = StrTemp.Substring(comma + 1)
                             Else
                                 StrTemp = StrTemp.Substring(comma)
                             End If
                         Else
                             If usb.Checked = True Then
-                                comma = InStr(StrTemp, Chr(13))
+                                comma = InStr(StrTemp, ControlChars.Cr)
                                 StrResult(linecount, 6) = StrTemp.Substring(0, comma - 1)
                             End If
                         End If
@@ -425,10 +425,10 @@ Partial Public Class Form1
                     Catch ex As ArgumentOutOfRangeException
                         ' A record that does not parse gets no row and is dropped up to its line feed.
                         linecount = linecount - 1
-                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(Chr(10)) + 1)
+                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(ControlChars.Lf) + 1)
                     Catch ex As IndexOutOfRangeException
                         linecount = linecount - 1
-                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(Chr(10)) + 1)
+                        StrTemp = StrTemp.Substring(StrTemp.IndexOf(ControlChars.Lf) + 1)
                     End Try
                 End While
                 Str1 = ""
@@ -476,7 +476,7 @@ Partial Public Class Form1
     Private Sub downloaderror()        'Error reports on the size of the data downloaded
 
         Dim result As MsgBoxResult
-        result = MsgBox("Download Error" + Chr(13) + Chr(10) + " Do you want to try again ?", MsgBoxStyle.YesNo)
+        result = MsgBox("Download Error" + vbCrLf + " Do you want to try again ?", MsgBoxStyle.YesNo)
         ' Sets to re-download data
         If result = MsgBoxResult.Yes Then
             ' Set to repeat download
@@ -514,7 +514,7 @@ Partial Public Class Form1
         Try
             Dim index As Short
             While Str2temp.Length > 5
-                index = Str2temp.IndexOf(Chr(13))
+                index = Str2temp.IndexOf(ControlChars.Cr)
                 ' Each record is read at fixed positions: 6, 8, 8, 5 and 1 characters, with single
                 ' separators at 6, 15, 24 and 30. Each record must end in CR LF, and Remove drops
                 ' the record up to and including that pair. A short record ends the loop through
@@ -621,7 +621,7 @@ Partial Public Class Form1
         ' joining the last one.
         TextBox40.Text = ""
         ' str itself gains the CR LF, so every caller sets str again before the next send.
-        str = str & Chr(13) & Chr(10)
+        str = str & vbCrLf
         Dim ASCII As Encoding = System.Text.Encoding.ASCII
         Dim sendbytes As Byte() = ASCII.GetBytes(str)
         ' ASCII yields one byte per character, so str.Length equals the byte count passed to

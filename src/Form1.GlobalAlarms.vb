@@ -92,7 +92,7 @@ Partial Public Class Form1
                 alcounter11.Refresh()
 
 
-                a = InStr(StrTemp, Chr(13))
+                a = InStr(StrTemp, ControlChars.Cr)
                 alval(linecount, 1) = StrTemp.Substring(0, a - 1)
                 ' Drops the location text, the CR and the two characters after it, then the next
                 ' line skips the first comma field, which is not stored.
@@ -708,7 +708,7 @@ Partial Public Class Form1
                 InstDiscGrid.Item(2, b - 1).Value = c
                 parsedata = parsedata.Remove(0, a + 1)
                 c = ""
-                a = CShort(parsedata.IndexOf(Chr(13)))
+                a = CShort(parsedata.IndexOf(ControlChars.Cr))
                 If a > 0 Then
                     c = CStr(parsedata.Substring(0, a))
                 End If

@@ -229,12 +229,12 @@ Partial Public Class Form1
 
         ' CR LF is added, so a last line typed without one is printed too.
         strstore = TextBoxBarCodes.Text & vbCrLf
-        iqr = strstore.IndexOf(Chr(13))
+        iqr = strstore.IndexOf(ControlChars.Cr)
 
         ' An empty line, whose CR sits at index 0, is passed over without printing.
         Do Until strstore = "" Or conn = False Or iqr < 0
 
-            iqr = strstore.IndexOf(Chr(13))
+            iqr = strstore.IndexOf(ControlChars.Cr)
             Dim code11 As String = ""
             If iqr > 0 Then
                 code11 = strstore.Substring(0, iqr)
