@@ -11,7 +11,7 @@ Partial Public Class Form1
 
         ' With no selection the index is -1 and no case matches. str then still holds the previous
         ' command, and send1 sends it again.
-        Select Case CStr(SetSensorType.SelectedIndex)
+        Select Case SetSensorType.SelectedIndex
 
             Case 0
                 str = ":TK"
@@ -49,7 +49,7 @@ Partial Public Class Form1
 
         ' Only leaving the :TM sensor (index 8, the one that sets mv) sends :SC. That is the same
         ' command SetTCType sends for its first scale, so the scale is reset after :TM.
-        If (CStr(SetSensorType.SelectedIndex) <> 8) And (mv = True) Then
+        If (SetSensorType.SelectedIndex <> 8) And (mv = True) Then
             Dim i = My.Computer.Clock.TickCount
 
             ' Spins for 500 ms on the UI thread before the next command. The form does not repaint
@@ -76,7 +76,7 @@ Partial Public Class Form1
 
     Private Sub SetTCType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetTCType.SelectedIndexChanged
 
-        Select Case CStr(SetTCType.SelectedIndex)
+        Select Case SetTCType.SelectedIndex
             Case 0
                 str = ":SC"
             Case 1

@@ -419,13 +419,7 @@ Partial Public Class Form1
                 b = InStr(StrTemp, ",")
                 d = StrTemp.Substring(0, b - 1)
                 ' High and low are in tenths, for example "-50" is shown as -5.
-                Dim myval As Double = CDbl(c)
-                myval = myval / 10.0
-                Dim myvalstr As String = CStr(myval)
                 hmaster.Text = CStr(CDbl(c) / 10.0)
-                myval = CDbl(d)
-                myval = myval / 10.0
-                myvalstr = CStr(myval)
                 lmaster.Text = CStr(CDbl(d) / 10.0)
                 GoTo 1002
 1001:
@@ -502,15 +496,7 @@ Partial Public Class Form1
 
                     a = InStr(StrTemp, ",")
                     Dim c As String = StrTemp.Substring(0, a - 1)
-                    Dim myval As Double = CDbl(b)
-                    myval = myval / 10.0
-                    Dim myvalstr As String = CStr(myval)
-
-
                     hmaster.Text = CStr(CDbl(b) / 10.0)
-                    myval = CDbl(c)
-                    myval = myval / 10.0
-                    myvalstr = CStr(myval)
                     lmaster.Text = CStr(CDbl(c) / 10.0)
                     GoTo 1002
 1001:
@@ -684,33 +670,33 @@ Partial Public Class Form1
             Do While parsedata.Length > 5
 
                 InstDiscGrid.Rows.Add()
-                a = CShort(parsedata.IndexOf(","))
+                a = parsedata.IndexOf(",")
                 c = ""
                 ' An empty field, where the comma comes first, is stored as "". With no comma,
                 ' IndexOf returns -1 and Remove takes nothing.
                 If a > 0 Then
-                    c = CStr(parsedata.Substring(0, a))
+                    c = parsedata.Substring(0, a)
                 End If
                 InstDiscGrid.Item(0, b - 1).Value = c
                 parsedata = parsedata.Remove(0, a + 1)
                 c = ""
-                a = CShort(parsedata.IndexOf(","))
+                a = parsedata.IndexOf(",")
                 If a > 0 Then
-                    c = CStr(parsedata.Substring(0, a))
+                    c = parsedata.Substring(0, a)
                 End If
                 InstDiscGrid.Item(1, b - 1).Value = c
                 parsedata = parsedata.Remove(0, a + 1)
                 c = ""
-                a = CShort(parsedata.IndexOf(","))
+                a = parsedata.IndexOf(",")
                 If a > 0 Then
-                    c = CStr(parsedata.Substring(0, a))
+                    c = parsedata.Substring(0, a)
                 End If
                 InstDiscGrid.Item(2, b - 1).Value = c
                 parsedata = parsedata.Remove(0, a + 1)
                 c = ""
-                a = CShort(parsedata.IndexOf(ControlChars.Cr))
+                a = parsedata.IndexOf(ControlChars.Cr)
                 If a > 0 Then
-                    c = CStr(parsedata.Substring(0, a))
+                    c = parsedata.Substring(0, a)
                 End If
                 InstDiscGrid.Item(3, b - 1).Value = c
                 ' The line end is CR LF, so two characters are removed. With no CR the last row
