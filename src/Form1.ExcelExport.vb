@@ -12,9 +12,6 @@ Imports wclBrowsing
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-#Region "NECESSARY FOR SETUP READ id=6"
-#End Region
-
 #Region "creates allarms"
 
     Private Sub clearalarms_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -23,8 +20,6 @@ Partial Public Class Form1
 
 #End Region
 
-#Region "most useful clock read id3=8"
-
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
 
     End Sub
@@ -32,14 +27,10 @@ Partial Public Class Form1
     Private Sub alcounter10_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles alcounter10.TextChanged
 
     End Sub
-#End Region
-
-#Region "Set po to 0 or 1 id1=11"
 
     Private Sub TextBoxBatPower_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxBatPower.TextChanged
 
     End Sub
-#End Region
 
     Private Sub TextBox2_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
 
