@@ -242,9 +242,8 @@ Partial Public Class Form1
             ' Five or fewer characters left are not treated as a record.
             Do While text1.Length > 5
 
-                ' CChar of vbCrLf keeps only the first character, the CR. With no CR this is -1,
-                ' and the Substring below throws.
-                Dim poslf As Short = text1.IndexOf(CChar(vbCrLf))
+                ' With no CR this is -1, and the Substring below throws.
+                Dim poslf As Short = text1.IndexOf(ControlChars.Cr)
 
                 ' Fixed-column record: fields at 0-5, 7-14, 16-23, 25-29, 31 and 33 up to the CR.
                 ' Each single separator becomes six spaces. A record with fewer than 33 characters
@@ -525,7 +524,7 @@ Partial Public Class Form1
 
                 If poslf > 0 Then parsedata = parsedata.Remove(0, poslf + 1)
 
-                poslf = parsedata.IndexOf(CChar(vbCrLf))
+                poslf = parsedata.IndexOf(ControlChars.Cr)
 
 
                 If poslf > 0 Then Str2 = parsedata.Substring(0, poslf)
